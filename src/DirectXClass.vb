@@ -103,6 +103,30 @@ Public Class DirectXClass
     Private Materials_() As Material
     Private Colors_() As Color
 
+    Public Sub New(ByVal MainForm As Form, ByVal pic_DirectX As PictureBox, ByVal cmb_Zone As ComboBox, ByVal trk_Time As TrackBar, ByVal num_ExitNumber As NumericUpDown, ByVal num_PersonNumber As NumericUpDown, ByVal cmbShowCellPaths As ComboBox, ByVal NumX_Int As NumericUpDown, ByVal NumY_Int As NumericUpDown, ByVal trk_Clipper As TrackBar, ByVal ProgramType As ProgramType_, ByVal Options As TTAMdataCls_00.cls_Options)
+        Me.MainForm = MainForm
+        Me.pic_DirectX = pic_DirectX
+        Me.cmb_Zone = cmb_Zone
+        Me.trk_Time = trk_Time
+        Me.num_ExitNumber = num_ExitNumber
+        Me.num_PersonNumber = num_PersonNumber
+        Me.cmbShowCellPaths = cmbShowCellPaths
+        Me.NumX_Int = NumX_Int
+        Me.NumY_Int = NumY_Int
+        Me.trk_Clipper = trk_Clipper
+        Me.ProgramType = ProgramType
+        Me.Options = Options
+        ReDim Materials_(11)
+        ReDim Colors_(11)
+        RampColor = Color.FromArgb(200, Color.Gray)
+        StairColor = Color.FromArgb(200, Color.SteelBlue)
+        LiftColor = Color.FromArgb(200, Color.DimGray)
+        ZoneEndColor = Color.FromArgb(200, Color.Black)
+        AddHandler pic_DirectX.MouseMove, AddressOf Meshes_MouseMove
+        AddHandler MainForm.KeyDown, AddressOf QRA_KeyPress
+        InitializeGraphics()
+    End Sub
+
     ''' <summary>
     ''' Creates the windowed device on pic_DirectX with a 16-bit depth buffer, then builds meshes
     ''' and materials. Returns False only for a DirectXException, after showing its details. Other
@@ -1770,14 +1794,14 @@ Public Class DirectXClass
                 UpDown += ChangeRota * 50
 
             Case Keys.Add
-                If sender.Modifiers.ShiftKey = Keys.Shift Then
+                If e.Modifiers = Keys.Shift Then
                     ZoomZ -= ChangeZoom
                 Else
                     ZoomZ += ChangeZoom
                 End If
 
             Case Keys.Delete
-                If sender.Modifiers.Shift = Keys.Shift Then
+                If e.Modifiers = Keys.Shift Then
                     ZoomZ += ChangeZoom
 
                 Else

@@ -378,6 +378,13 @@ Public Class TTAMdataCls_00
 
                 Public DetectionType As Integer = 0
 
+                Public Enum DetectionMethod_
+                    TimeDetection = 0
+                    SmokeTemp = 1
+                    SmokeVis = 2
+                    SprinklerActivation = 3
+                End Enum
+
                 Public DetectionValue As String = "0"
 
                 Public PhasedEgress As New cls_PhasedEgress()
@@ -578,17 +585,17 @@ Public Class TTAMdataCls_00
 
                     ' Every column is typed String, so camera values are stored and read back
                     ' as text.
-                    .Columns.Add("Rotate_X", Type.GetType("System.String"))
+                    .Columns.Add("Rotate_X", System.Type.GetType("System.String"))
 
-                    .Columns.Add("Rotate_Y", Type.GetType("System.String"))
+                    .Columns.Add("Rotate_Y", System.Type.GetType("System.String"))
 
-                    .Columns.Add("Zoom", Type.GetType("System.String"))
+                    .Columns.Add("Zoom", System.Type.GetType("System.String"))
 
-                    .Columns.Add("LeftRight", Type.GetType("System.String"))
+                    .Columns.Add("LeftRight", System.Type.GetType("System.String"))
 
-                    .Columns.Add("UpDown", Type.GetType("System.String"))
+                    .Columns.Add("UpDown", System.Type.GetType("System.String"))
 
-                    .Columns.Add("Time", Type.GetType("System.String"))
+                    .Columns.Add("Time", System.Type.GetType("System.String"))
 
                 End With
 

@@ -99,7 +99,7 @@ Partial Public Class frm_EditData
 			Case "Floor"
 				' Data is expected to hold the edited element first in its collection. Only item 0
 				' is used, and an empty collection throws here.
-				aZone = Data.AllZones.Item(0)
+				aZone = Data.AllZones(0)
 
 				'build buy text
 				mytext = "<Type = Floor"
@@ -163,7 +163,7 @@ Partial Public Class frm_EditData
 				mytext = mytext & ">"
 				aZone = Nothing
 			Case "Area"
-				aArea = Data.AllAreas.Item(0)
+				aArea = Data.AllAreas(0)
 
 				'build buy text
 				mytext = "<Type = Area"
@@ -200,7 +200,7 @@ Partial Public Class frm_EditData
 				mytext = mytext & ">"
 				aArea = Nothing
 			Case "Stair"
-				aStair = Data.AllZones.Item(0)
+				aStair = Data.AllZones(0)
 
 				'build buy text
 				mytext = "<Type = Stair"
@@ -247,7 +247,7 @@ Partial Public Class frm_EditData
 				mytext = mytext & ">"
 				aStair = Nothing
 			Case "Lift"
-				aLift = Data.AllZones.Item(0)
+				aLift = Data.AllZones(0)
 
 				'build buy text
 				mytext = "<Type = Lift"
@@ -287,7 +287,7 @@ Partial Public Class frm_EditData
 				mytext = mytext & ">"
 				aLift = Nothing
 			Case "Exit"
-				aExits = Data.AllExits.Item(0)
+				aExits = Data.AllExits(0)
 
 				'build buy text
 				mytext = "<Type = Exit"
@@ -312,7 +312,7 @@ Partial Public Class frm_EditData
 				mytext = mytext & ">"
 				aExits = Nothing
 			Case "Heat Release Rate"
-				aHRRs = Data.AllHRRs.Item(0)
+				aHRRs = Data.AllHRRs(0)
 
 				'build buy text
 				mytext = "<Type = HRR"
@@ -365,7 +365,7 @@ Partial Public Class frm_EditData
 				mytext = mytext & ">"
 				aHRRs = Nothing
 			Case "Ventilation"
-				aVents = Data.AllVents.Item(0)
+				aVents = Data.AllVents(0)
 
 				'build buy text
 				mytext = "<Type = Vent"
@@ -429,7 +429,7 @@ Partial Public Class frm_EditData
 				aVents = Nothing
 			Case "Ramp/ Escalator"
 				' Ramps come from AllRamps, not AllZones.
-				aRamp_Esc = Data.AllRamps.Item(0)
+				aRamp_Esc = Data.AllRamps(0)
 
 				'build buy text
 				mytext = "<Type = Ramp"
@@ -464,9 +464,9 @@ Partial Public Class frm_EditData
 			points(2) = Strings.Right(points(0), Len(points(0)) - InStr(points(0), ">"))
 			TextBox.SelectedText = points(1) & mytext & points(2)
 		Else
-			' In Add mode the tag goes on its own line, with a carriage return on both sides,
+			' In Add mode the tag goes on its own line, with a line break on both sides,
 			' after the existing text.
-			TextBox.Text = TextBox.Text & vbCr & mytext & vbCr
+			TextBox.Text = TextBox.Text & vbLf & mytext & vbLf
 		End If
 
 

@@ -265,8 +265,8 @@ Partial Public Class frm_EditData
             ' points are kept.
             If DataPointsFloor.Columns.Count = 0 Then
 
-                a.Columns.Add("x", Type.GetType("System.Single"))
-                a.Columns.Add("y", Type.GetType("System.Single"))
+                a.Columns.Add("x", System.Type.GetType("System.Single"))
+                a.Columns.Add("y", System.Type.GetType("System.Single"))
 
             End If
 
@@ -276,8 +276,8 @@ Partial Public Class frm_EditData
             ' The wall list always holds at least one table before the grid is bound to it.
             If DataPointsWalls.Count = 0 Then
                 Dim a As New DataTable
-                a.Columns.Add("x", Type.GetType("System.Single"))
-                a.Columns.Add("y", Type.GetType("System.Single"))
+                a.Columns.Add("x", System.Type.GetType("System.Single"))
+                a.Columns.Add("y", System.Type.GetType("System.Single"))
 
 
                 DataPointsWalls.Add(a)
@@ -293,8 +293,8 @@ Partial Public Class frm_EditData
         Dim b As New DataTable
 
 
-        b.Columns.Add("x", Type.GetType("System.Single"))
-        b.Columns.Add("y", Type.GetType("System.Single"))
+        b.Columns.Add("x", System.Type.GetType("System.Single"))
+        b.Columns.Add("y", System.Type.GetType("System.Single"))
 
         DataPointsWalls.Add(b)
 
@@ -316,8 +316,8 @@ Partial Public Class frm_EditData
         ' to point at.
         If DataPointsWalls.Count = 0 Then
             Dim b As New DataTable
-            b.Columns.Add("x", Type.GetType("System.Single"))
-            b.Columns.Add("y", Type.GetType("System.Single"))
+            b.Columns.Add("x", System.Type.GetType("System.Single"))
+            b.Columns.Add("y", System.Type.GetType("System.Single"))
             DataPointsWalls.Add(b)
             num_WallNumber.Maximum = 1
             num_WallNumber.Minimum = 1

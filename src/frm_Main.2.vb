@@ -26,7 +26,7 @@ Partial Public Class frm_Main
         SP_Set
         SP_Get
     End Enum
-    Private Sub cmdMovie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdMovie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_RecordMovie.Click
         Dim i As Integer
         Dim FileName As String
         Dim Files As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
@@ -110,7 +110,7 @@ Partial Public Class frm_Main
         DirectX_.Render(cmb.SelectedItem)
     End Sub
 
-    Private Sub cmdAxis_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdAxis_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Axis.Click
         Dim cmd As Button
         Dim frm As New frm_ShowAxis
         frm.ShowInTaskbar = False
@@ -126,12 +126,12 @@ Partial Public Class frm_Main
         End If
     End Sub
 
-    Private Sub chk_ViewExitInfo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chk_ViewExitInfo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_ViewExitInfo.CheckedChanged
         Dim chk As CheckBox = sender
         pan_ExitsData.Visible = chk.Checked
     End Sub
 
-    Private Sub cmd_PlayPause_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_PlayPause_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_PlayPause.Click
         Dim Button As Button
         Button = sender
         If Button.Text = "Play" Then
@@ -191,7 +191,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Private Sub cmd_Rewind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Rewind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Rewind.Click
         If cmd_PlayPause.Text = "Pause" Then
             ' Each click while playing lowers Speed, skipping 0, so 1 becomes −1 and 3 becomes 2.
             ' Negative speeds play backwards.
@@ -204,7 +204,7 @@ Partial Public Class frm_Main
 
     End Sub
 
-    Private Sub cmd_FastForward_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_FastForward_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_FastForward.Click
 
         If cmd_PlayPause.Text = "Pause" Then
             ' Mirrors rewind: −1 becomes 1 and each further click raises Speed by one.
@@ -220,7 +220,7 @@ Partial Public Class frm_Main
 
 #Region "Graphics"
 
-    Public Sub cmd_ShowTab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub cmd_ShowTab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_ShowTab.Click
         Dim cmd As Button
         cmd = sender
         If dataViewResults.Visible = False Then

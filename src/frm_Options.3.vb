@@ -159,6 +159,7 @@ Partial Public Class frm_Options
          My.Application.frmMain.DirectX_.Options = Me.Options
          ' Reached only when every field converted without error, after DirectX has been given the
          ' updated Options.
+         Me.DialogResult = System.Windows.Forms.DialogResult.OK
          Me.Close()
 
       Catch ex As Exception

@@ -92,7 +92,7 @@ Partial Module mod_LoadData
                                     ' before the other fields.
                                     ReDim Preserve TempA.AllZones(UBound(TempA.AllZones) + 1)
                                     TempA.AllZones(UBound(TempA.AllZones)) = New Zones(Options, True, False)
-                                    TempA.AllZones(UBound(TempA.AllZones)).Type = Floor
+                                    TempA.AllZones(UBound(TempA.AllZones)).Type = Zones.ZoneType.Floor
 
                                     With TempA.AllZones(UBound(TempA.AllZones))
                                         ' The array gets AnalysisTime / TimeStepSmk + 1

@@ -9,9 +9,9 @@ Partial Module mod_LoadData
 	
 #Region " Create Zone for Lift Shaft "
     Private Sub GenerateLiftZones(ByRef TempA As TTAMAnalysis)
-        Dim ZoneFrom As TTAMdataCls_00.Zones
-        Dim ZoneLiftCar As TTAMdataCls_00.Zones
-        Dim ZoneLiftShaft As TTAMdataCls_00.Zones
+        Dim ZoneFrom As Zones
+        Dim ZoneLiftCar As Zones
+        Dim ZoneLiftShaft As Zones
 
         Dim NrOfPeople As Single
         Dim TimeToEmptyQ As Single
@@ -28,8 +28,8 @@ Partial Module mod_LoadData
             ' TotalZones goes up by two per lift, one here and one for the car, and keeps adding
             ' to its earlier value.
             TotalZones += 1
-            ZoneLiftShaft = New TTAMdataCls_00.Zones(Options, True, False)
-            ZoneLiftShaft.Type = TTAMdataCls_00.Zones.ZoneType.LiftShaft
+            ZoneLiftShaft = New Zones(Options, True, False)
+            ZoneLiftShaft.Type = Zones.ZoneType.LiftShaft
 
             ZoneLiftShaft.Length = ZoneFrom.Length
             ZoneLiftShaft.Width = ZoneFrom.Width
@@ -57,7 +57,7 @@ Partial Module mod_LoadData
             End With
 
             '3. Do Lift car
-            ZoneLiftCar = New TTAMdataCls_00.Zones(Options, False, True)
+            ZoneLiftCar = New Zones(Options, False, True)
 
             'Link both zones together
             ZoneLiftCar.Lift.myLiftShaft = ZoneLiftShaft
@@ -65,7 +65,7 @@ Partial Module mod_LoadData
 
             With ZoneLiftCar
                 .LiftCar = True
-                .Type = TTAMdataCls_00.Zones.ZoneType.Lift
+                .Type = Zones.ZoneType.Lift
                 TotalZones += 1
                 .Area_Nett = ZoneFrom.Width * ZoneFrom.Length
                 .Height = 3

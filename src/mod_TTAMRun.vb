@@ -165,7 +165,8 @@ Partial Friend Module mod_TTAMRun
 
                     My.Application.frmMain.DirectX_.OnResetDevice(My.Application.frmMain.DirectX_.device, New EventArgs())
 
-                    .txt_Results.Text = WriteResults(Options, TTAMdata)
+                    ' The text box breaks lines at vbLf only under Mono; WriteResults ends its lines with vbCr.
+                    .txt_Results.Text = Replace(WriteResults(Options, TTAMdata), vbCr, vbLf)
 
                 End With
 

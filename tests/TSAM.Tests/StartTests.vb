@@ -1,0 +1,10 @@
+Public Class StartTests
+    <Fact>
+    Public Sub CheckDate_RefusesALicenceDateThatHasPassed()
+        Using closer As New MessageCloser
+            Dim ok As Boolean = Global.TSAM.My.MyProject.Application.CheckDate(DateTime.Today.AddDays(-1), DateTime.Today, DateTime.Today, True)
+            Assert.False(ok)
+            Assert.Contains("expired", closer.AllText)
+        End Using
+    End Sub
+End Class
