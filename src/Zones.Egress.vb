@@ -152,10 +152,11 @@ Partial Public Class Zones
                 End If
                 .Docked = False
                 LiftMoveTime = 0
-                If .myDestinationZone Is Nothing Then Exit Sub
             End If
 
-            If .Docked Then
+            If .myDestinationZone Is Nothing Then
+                ' Nobody aboard and no calls: the car stays where it is.
+            ElseIf .Docked Then
                 LiftDoorTime += dt
                 If LiftDoorTime >= .TimeDoorsOpen Or NumPeople >= Area_Nett * Options.Egress.MaxDensity Then
                     .myLiftCalls.Remove(.myDestinationZone)
@@ -176,6 +177,7 @@ Partial Public Class Zones
             End If
         End With
 
+        If Not Lift.Z Is Nothing AndAlso t <= UBound(Lift.Z) Then Lift.Z(t) = Position.Z
         For Each aPerson As Person In Population
             aPerson.Egress.Position.Z = Position.Z
         Next

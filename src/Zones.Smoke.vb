@@ -139,6 +139,7 @@ Partial Public Class Zones
                         If .Mech.NumperOfExtractPoints > 0 Then V_smk = Min(V_smk, .Mech.NumperOfExtractPoints * Vmax)
                         s.SmkVented += V_smk * rho_l
                         m_out += V_smk * rho_l
+                        .MassVented += V_smk * rho_l * dt
                     End If
                 End If
                 If mv > 0 Then
@@ -178,7 +179,7 @@ Partial Public Class Zones
             With MyHRR.Spk
                 ' Once the sprinklers are on: smoke held at C_smk and the layer dragged down to
                 ' 80% of the height.
-                If .Availible And .Activated And M > 0 Then
+                If .Availible And .Activated And t * dt >= .SpkActivationTime And M > 0 Then
                     If .LimitSmkTemp And s.K > .C_smk + 273 Then s.K = Max(.C_smk + 273, Ta)
                     If .DropLayer And Not .LayerHasDroped Then
                         Dim E2 As Single = cp * rho_a * Ta * 0.8 * A * Height
@@ -256,7 +257,7 @@ Partial Public Class Zones
             Case Vents.When_.Time : Return t * Options.Analysis.TimeStepSmk >= Value
             Case Vents.When_.Temperature : Return smk_t.K >= Value + 273
             Case Vents.When_.Visibility : Return smk_t.K > 0 And smk_t.Vis_Ref <= Value
-            Case Vents.When_.Sprinkers : Return Not MyHRR Is Nothing AndAlso MyHRR.Spk.Activated
+            Case Vents.When_.Sprinkers : Return Not MyHRR Is Nothing AndAlso MyHRR.Spk.Activated And t * Options.Analysis.TimeStepSmk >= MyHRR.Spk.SpkActivationTime
         End Select
     End Function
 

@@ -258,6 +258,7 @@
                             Next
                         End If
                         .SetExitLocation(anExitData, Me, ZoneTo)
+                        If ZoneTo.Type = ZoneType.LiftShaft Then .ExitTo = ZoneTo.Lift.myLift
                     End With
 
                     ' The door's vent, made by LoadExits as VENT_ and the exit's name.

@@ -242,6 +242,7 @@ Partial Public Class frm_Main
         Me.chk_Graph.Location = New System.Drawing.Point(6, 48)
         Me.chk_Graph.Name = "chk_Graph"
         Me.chk_Graph.Text = "Graph"
+        Me.chk_Graph.Checked = True
         Me.chk_Expand.AutoSize = True
         Me.chk_Expand.Location = New System.Drawing.Point(80, 48)
         Me.chk_Expand.Name = "chk_Expand"

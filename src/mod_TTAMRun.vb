@@ -1235,12 +1235,12 @@ nextiteration:
                         My.Application.frmMain.cmb_GraphicZones.Items.Add(.Name)
 
                         Values &= "Name = " & .Name & vbCr
-                        For j As Integer = 1 To 6
+                        For j As Integer = 1 To 7
                             Select Case j
                                 ' VB evaluates "1 And (test)" bitwise. True is -1, so it leaves 1
-                                ' and the case matches j = 1. False gives 0, which no j in 1 to 6
+                                ' and the case matches j = 1. False gives 0, which no j in 1 to 7
                                 ' matches, so the line is skipped for other application types.
-                                ' Cases 3 to 6 below use the same idiom.
+                                ' Cases 3 to 7 below use the same idiom.
                                 Case 1 And (My.Application.Type = AppType.TTAM Or My.Application.Type = AppType.TSEA Or My.Application.Type = AppType.BuildingQRA)
                                     Values &= "- Initial Population = " & .InitialPopulation & vbCr
 

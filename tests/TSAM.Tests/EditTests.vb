@@ -1,5 +1,3 @@
-Imports TSAM
-
 Public Class EditTests
     Private Const FloorLine As String = "<Type = Floor, Area = Area1, Height = 3, Origin = 0:0:0, Name = Floor1>"
 

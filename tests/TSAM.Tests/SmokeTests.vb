@@ -45,20 +45,21 @@ Public Class SmokeTests
         SelectedCase = New TTAMdataCls_00 With {.Options = Options}
         TTAMdata_Result = Data
         Dim frm As New frm_Main
-        frm.DirectX_ = New DirectXClass(frm, frm.pic_DirectX, frm.cmb_GraphicZones, frm.trk_Time, frm.num_ExitNumber, frm.num_Person, frm.cmbShowCellPaths, frm.NumX_Int, frm.NumY_Int, frm.trk_Clipper, DirectXClass.ProgramType_.TTAM, Options)
+        ' The 3D view is not drawn here: its zone list handler is taken off.
+        RemoveHandler frm.cmb_GraphicZones.SelectedIndexChanged, [Delegate].CreateDelegate(GetType(EventHandler), frm, "cmb_GraphicZonesIndexChanged")
         Global.TSAM.My.MyProject.Application.frmMain = frm
         Dim Text As String = WriteResults(Options, Data)
         Dim cmb As New ComboBox
         cmb.Items.Add(Room.Name) : cmb.SelectedIndex = 0
-        Dim MaxC As Double = 0, Below As Integer = -1
+        Dim MaxC As Double = 0, Over100 As Integer = -1
         For t As Integer = 0 To 300
             Dim C As Double = GetResultValue("Hot Layer - Temperature(C)", t, cmb, Options, Data)
             Assert.Equal(CDbl(Room.smk(t).K - 273), C)
             MaxC = Math.Max(MaxC, C)
-            If Below < 0 And GetResultValue("Hot Layer - Height(m)", t, cmb, Options, Data) < 2.1 Then Below = t
+            If Over100 < 0 And C > 100 Then Over100 = t
         Next
         Assert.Contains("- Maximum smoke temp (C) = " & Format(MaxC, "0.00"), Text)
-        Assert.Contains("layer less than 2.1m @ " & Below & " sec", Text)
+        Assert.Contains("- Temperature exceeds 100C @ " & Over100 & " sec", Text)
     End Sub
 
     <Fact>

@@ -13,6 +13,11 @@ Public Class View3DTests
         Return f
     End Function
 
+    Private Shared Sub Done(ByVal f As frm_Main)
+        Global.TSAM.My.MyProject.Application.frmMain = Nothing
+        f.Dispose()
+    End Sub
+
     Private Shared Function SavedView(ByVal f As frm_Main, ByVal t As Integer) As Bitmap
         f.trk_Time.Value = t
         Dim FileName As String = IO.Path.Combine(IO.Path.GetTempPath, "View3D_" & t & ".png")
@@ -55,6 +60,7 @@ Public Class View3DTests
             Assert.Equal(Early.GetPixel(200, 295), Late.GetPixel(200, 295))
             Assert.Equal("", closer.AllText)
         End Using
+        Done(f)
     End Sub
 
     <Fact>
@@ -107,7 +113,7 @@ Public Class View3DTests
         Assert.False(PlayTimer().Enabled)
         Tick()
         Assert.Equal(50, f.trk_Time.Value)
-        f.Dispose()
+        Done(f)
     End Sub
 
 End Class
