@@ -57,7 +57,7 @@ Partial Public Class frm_Main
         ' button or the inbox group clears MovieRunning.
         For i = 0 To trk_Time.Maximum
             If MovieRunning = False Then Exit For
-            DirectX_.Render(i, cmb_GraphicZones.SelectedItem)
+            DirectX_.Render(cmb_GraphicZones.SelectedItem, i)
             ' The frame index is padded to four digits so files sort in play order; seconds = i ×
             ' TimeStepSmk, e.g. i = 12 with step 5 gives "0012 Name_Pic 60 sec.Png".
             SurfaceLoader.Save(st & "\" & Format(i, "0000") & " " & FileNameNoExt & "_Pic " & i * SelectedCase.Options.Analysis.TimeStepSmk & " sec.Png", ImageFileFormat.Png, DirectX_.device.GetBackBuffer(0, 0, BackBufferType.Mono))
@@ -97,7 +97,7 @@ Partial Public Class frm_Main
 
             SurfaceLoader.Save(FileName, ImageFileFormat.Png, DXImage)
 
-            Clipboard.SetImage(Image.FromFile(FileName))
+            Clipboard.SetImage(Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(FileName))))
         Catch ex As Exception
 
         End Try

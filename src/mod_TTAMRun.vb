@@ -751,6 +751,7 @@ nextiteration:
                 End If
 
             Next
+            If Not frmrun Is Nothing AndAlso frmrun.chk_UpdateGraphics.Checked Then My.Application.frmMain.DirectX_.Rendering = False
 
 
             CalcAvDirectionForPeople(t_max, t_step, Options)
