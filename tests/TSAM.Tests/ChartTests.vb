@@ -3,6 +3,7 @@
 ''' after a run of two 10 x 10 x 3 m rooms, one with a fast t-squared fire.
 ''' </summary>
 Public Class ChartTests
+    Inherits BehindLicence
 
     Private Shared Options As TTAMdataCls_00.cls_Options
     Private Shared Zones As ComboBox

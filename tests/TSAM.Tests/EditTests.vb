@@ -1,4 +1,5 @@
 Public Class EditTests
+    Inherits BehindLicence
     Private Const FloorLine As String = "<Type = Floor, Area = Area1, Height = 3, Origin = 0:0:0, Name = Floor1>"
 
     ' Opens the editor on a tab filled by the test and presses OK.

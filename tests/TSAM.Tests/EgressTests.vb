@@ -2,6 +2,7 @@
 ''' Occupants of a 10 x 10 m floor with one door to the outside, run through MainRun.
 ''' </summary>
 Public Class EgressTests
+    Inherits BehindLicence
 
     Private Shared Function Run(ByVal ExitWidth As String) As Zones
         Global.TSAM.My.MyProject.Application.Type = AppType.TTAM

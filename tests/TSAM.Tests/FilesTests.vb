@@ -4,6 +4,7 @@ Imports TSAM
 ''' File menu, movie recording and the unsaved-case messages of the main window.
 ''' </summary>
 Public Class FilesTests
+    Inherits BehindLicence
     Private Const FloorLine As String = "<Type = Floor, Area = Area1, Height = 3, Origin = 0:0:0, Name = Floor1>"
 
     Private Shared ReadOnly Property App As Global.TSAM.My.MyApplication

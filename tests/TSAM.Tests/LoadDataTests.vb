@@ -3,6 +3,7 @@
 ''' two floors on one area, a fire, a vent between them and a stair; and three faulty inputs.
 ''' </summary>
 Public Class LoadDataTests
+    Inherits BehindLicence
 
     Private Shared ReadOnly Good() As String = {
         "<Type = Area, PictureFilePath = , Coordinates = 0*0:20*0:20*10:0*10, Scale = 10, OffsetX = 10, OffsetY = 10, Name = Plan>",

@@ -2,6 +2,7 @@
 ''' The analysis options dialog (Options menu, frm_Options): shown values, OK, the refusal of a bad time step, Cancel.
 ''' </summary>
 Public Class OptionsTests
+    Inherits BehindLicence
 
     Private Shared Function NewMain() As frm_Main
         Global.TSAM.My.MyProject.Application.Type = AppType.TSAM

@@ -2,6 +2,7 @@
 ''' The Run button (frm_Main.cmd_Run through frm_Run to MainRun) on a 10 x 10 x 3 m room with a fire.
 ''' </summary>
 Public Class RunTests
+    Inherits BehindLicence
 
     Private Shared Function NewMain() As frm_Main
         Global.TSAM.My.MyProject.Application.Type = AppType.TSAM

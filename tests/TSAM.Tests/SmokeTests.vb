@@ -3,6 +3,7 @@
 ''' InitaliseZones and MainTimeStep.
 ''' </summary>
 Public Class SmokeTests
+    Inherits BehindLicence
 
     Private Shared Options As TTAMdataCls_00.cls_Options
     Private Shared Data As TTAMAnalysis

@@ -1,4 +1,5 @@
 Public Class StartTests
+    Inherits BehindLicence
     <Fact>
     Public Sub CheckDate_RefusesALicenceDateThatHasPassed()
         Using closer As New MessageCloser

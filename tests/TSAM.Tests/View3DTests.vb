@@ -4,6 +4,7 @@ Imports Microsoft.DirectX.Direct3D
 ''' The 3D view (DirectXClass on the Direct3D stand-in) and the play controls of the main window.
 ''' </summary>
 Public Class View3DTests
+    Inherits BehindLicence
 
     Private Shared Function NewMain() As frm_Main
         Global.TSAM.My.MyProject.Application.Type = AppType.TSAM
