@@ -38,7 +38,7 @@ Partial Class frm_EgressRates
         Me.Controls.Add(Me.graph_Rates)
         Me.Name = "frm_EgressRates"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Exit flow rates"
         Me.ResumeLayout(False)
 

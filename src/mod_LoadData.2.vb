@@ -123,6 +123,7 @@ Partial Module mod_LoadData
                             If IsNumeric(SplitText(1)) Then
                                 TempA.AllZones(UBound(TempA.AllZones)).Height = SplitText(1)
                             Else
+                                If ChkErrors Then MsgBox("Error reading input.  Check Floor Lines: " & vbCr & Join(SplitText, "="), MsgBoxStyle.Exclamation)
                                 LoadZones = False
                                 Exit Function
                             End If
@@ -376,6 +377,7 @@ Partial Module mod_LoadData
                             If IsNumeric(SplitText(1)) Then
                                 TempA.AllZones(UBound(TempA.AllZones)).InitialPopulation = SplitText(1)
                             Else
+                                If ChkErrors Then MsgBox("Error reading input.  Check Floor Lines: " & vbCr & Join(SplitText, "="), MsgBoxStyle.Exclamation)
                                 LoadZones = False
                                 Exit Function
                             End If
@@ -384,6 +386,7 @@ Partial Module mod_LoadData
                             If IsNumeric(SplitText(1)) Then
                                 TempA.AllZones(UBound(TempA.AllZones)).Density = SplitText(1)
                             Else
+                                If ChkErrors Then MsgBox("Error reading input.  Check Floor Lines: " & vbCr & Join(SplitText, "="), MsgBoxStyle.Exclamation)
                                 LoadZones = False
                                 Exit Function
                             End If

@@ -83,7 +83,8 @@ Public Class LoadDataTests
         Lines(4) = Lines(4).Replace("Height = 3", "Height = high")
         Using closer As New MessageCloser
             Assert.False(Load_Data(NewOptions(), Lines.ToArray, True, 0).LoadedOK1)
-            Assert.Equal("", closer.AllText)
+            Assert.Contains("Check Floor Lines", closer.AllText)
+            Assert.Contains("HEIGHT=HIGH", closer.AllText)
         End Using
     End Sub
 
