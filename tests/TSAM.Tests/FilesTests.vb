@@ -13,14 +13,9 @@ Public Class FilesTests
         End Get
     End Property
 
-    ' A main window joined as the Startup handler joins it.
+    ' A main window with no case file.
     Private Shared Function NewMain() As frm_Main
-        App.Type = AppType.TSAM
-        App.Name = "TSAM"
-        SelectedCase = New TTAMdataCls_00
-        Dim main As New frm_Main
-        AddHandler main.txt_Results.TextChanged, AddressOf main.SaveData
-        AddHandler main.txt_Input.TextChanged, AddressOf main.SaveData
+        Dim main As frm_Main = StartMain()
         App.FileName = ""
         App.FileChange = False
         Return main
@@ -94,7 +89,6 @@ Public Class FilesTests
     Public Sub RecordMovie_OnASavedCase_WritesNumberedFrames()
         Dim FileName As String = TempFile()
         Using main = NewMain()
-            main.DirectX_ = New DirectXClass(main, main.pic_DirectX, main.cmb_GraphicZones, main.trk_Time, main.num_ExitNumber, main.num_Person, main.cmbShowCellPaths, main.NumX_Int, main.NumY_Int, main.trk_Clipper, DirectXClass.ProgramType_.TTAM, SelectedCase.Options)
             main.Show()
             main.SaveFile(FileName)
             main.trk_Time.Maximum = 3

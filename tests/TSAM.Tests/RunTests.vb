@@ -5,11 +5,7 @@ Public Class RunTests
     Inherits BehindLicence
 
     Private Shared Function NewMain() As frm_Main
-        Global.TSAM.My.MyProject.Application.Type = AppType.TSAM
-        SelectedCase = New TTAMdataCls_00
-        Dim f As New frm_Main
-        Global.TSAM.My.MyProject.Application.frmMain = f
-        f.DirectX_ = New DirectXClass(f, f.pic_DirectX, f.cmb_GraphicZones, f.trk_Time, f.num_ExitNumber, f.num_Person, f.cmbShowCellPaths, f.NumX_Int, f.NumY_Int, f.trk_Clipper, DirectXClass.ProgramType_.TTAM, SelectedCase.Options)
+        Dim f As frm_Main = StartMain()
         SelectedCase.Options.Analysis.AnalysisTime = 120
         SelectedCase.Options.Analysis.TimeStepSmk = 1
         SelectedCase.Options.General.ShowAnalysisTime = False

@@ -43,12 +43,9 @@ Public Class SmokeTests
     Public Sub WriteResults_AndGetResultValue_GiveTheSameFigures()
         Dim Room = Run("", "")
         Data.Tenability = t_CalcCalculateTenability(Options, Data)
-        SelectedCase = New TTAMdataCls_00 With {.Options = Options}
+        StartMain()
+        SelectedCase.Options = Options
         TTAMdata_Result = Data
-        Dim frm As New frm_Main
-        ' The 3D view is not drawn here: its zone list handler is taken off.
-        RemoveHandler frm.cmb_GraphicZones.SelectedIndexChanged, [Delegate].CreateDelegate(GetType(EventHandler), frm, "cmb_GraphicZonesIndexChanged")
-        Global.TSAM.My.MyProject.Application.frmMain = frm
         Dim Text As String = WriteResults(Options, Data)
         Dim cmb As New ComboBox
         cmb.Items.Add(Room.Name) : cmb.SelectedIndex = 0
