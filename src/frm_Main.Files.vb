@@ -109,6 +109,13 @@ Partial Public Class frm_Main
         e.Cancel = SaveCancelled
     End Sub
 
+    ' The editors shown with Show(Me) may only be hidden; they close with the main window so the application ends.
+    Private Sub frm_Main_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        For Each f As Form In OwnedForms
+            f.Close()
+        Next
+    End Sub
+
 #End Region
 
 #Region "Movie and Help"

@@ -115,4 +115,17 @@ Public Class FilesTests
             Assert.Null(App.Movie)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Exit_AfterTheEditorsWereOpened_LeavesNoFormOpen()
+        Dim main = NewMain()
+        main.Show()
+        main.cmb_Input.Items.Add("Floor")
+        main.cmb_Input.SelectedIndex = 0
+        EditData_Main.cmdCancel.PerformClick()
+        Assert.False(EditData_Main.Visible)
+        main.mnu_EditMovie.PerformClick()
+        main.mnu_Exit.PerformClick()
+        Assert.Empty(Application.OpenForms)
+    End Sub
 End Class
