@@ -82,9 +82,14 @@ Partial Public Class Zones
                 If Not aCell.myZoneCell Is Nothing Then .LocalDensity = aCell.myZoneCell.Density
             End If
 
-            ' The point the person heads for, ExitPosition of the way along the exit's width.
-            Ex = .ExitTowards.Position.x + Math.Sin(.ExitTowards.Orintation) * .ExitTowards.Width * .ExitPosition
-            Ey = .ExitTowards.Position.y + Math.Cos(.ExitTowards.Orintation) * .ExitTowards.Width * .ExitPosition
+            ' The point the person heads for, ExitPosition of the way along the exit's width. One who
+            ' has reached it in a cell the exit does not take its queue from heads for its middle.
+            For Each Fraction As Single In {.ExitPosition, 0.5F}
+                Ex = .ExitTowards.Position.x + Math.Sin(.ExitTowards.Orintation) * .ExitTowards.Width * Fraction
+                Ey = .ExitTowards.Position.y + Math.Cos(.ExitTowards.Orintation) * .ExitTowards.Width * Fraction
+                If aCell Is Nothing OrElse (Ex - .Position.X) ^ 2 + (Ey - .Position.Y) ^ 2 > 0.25 OrElse .ExitTowards.Waypoint.NearExitCells.Contains(aCell.myZoneCell) Then Exit For
+                .ExitPosition = 0.5
+            Next
 
             If aCell Is Nothing OrElse aCell.DirectionSet OrElse aCell.TD < 2 Then
                 Theta = Math.Atan2(Ex - .Position.X, Ey - .Position.Y)
