@@ -260,10 +260,11 @@ Public Class DirectXClass
 
             Next
 
-            If meshTextures Is Nothing Then
+            ' In TSAM mode Person.x is not loaded and materials stays Nothing, so this block is
+            ' skipped.
+            If meshTextures Is Nothing AndAlso materials IsNot Nothing Then
                 ' ReDim takes the upper bound, so meshMaterials gets materials.Length + 1 entries
-                ' and the last keeps default values. This block needs the materials list from the
-                ' Person.x load above.
+                ' and the last keeps default values.
                 ReDim meshMaterials(materials.Length)
                 '// Convert .x Material into Managed Direct3D Material
                 For i As Integer = 0 To materials.Length - 1
@@ -1178,6 +1179,8 @@ Public Class DirectXClass
         ' Must match the PositionTextured vertices in vertexImageBuffer.
         device.VertexFormat = CustomVertex.PositionTextured.Format
         device.DrawPrimitives(PrimitiveType.TriangleList, 0, 2)
+        ' Unbound again, so the image does not tint the meshes drawn after it.
+        device.SetTexture(0, Nothing)
         device.TextureState(0).AlphaArgument0 = TextureArgument.Diffuse
         device.TextureState(0).AlphaArgument1 = TextureArgument.Diffuse
 

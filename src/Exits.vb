@@ -271,7 +271,7 @@ Imports System.Math
         ExitFrom = ZoneFrom
         ' One Interval per smoke time step, indexed by t, with indices 0 to AnalysisTime /
         ' TimeStepSmk. Example: AnalysisTime 600 and TimeStepSmk 0.5 give indices 0 to 1200.
-        ReDim t(CInt(Int(Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk)))
+        ReDim t(CInt(Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk))
     End Sub
 
     Public Sub SwitchOnOffVent(ByVal t As Integer)
@@ -1712,6 +1712,8 @@ Imports System.Math
 
         If GoodCells.Count = 0 Then
             Waypoint.AllCells.Sort(AddressOf SortCellsNearest)
+            ' The fallback seed is its own parent, so the loop below grows from it.
+            Waypoint.AllCells(0).Parent = Waypoint.AllCells(0)
             GoodCells.Add(Waypoint.AllCells(0))
         End If
         GoodCells.Sort(AddressOf SortCellsRnd)
@@ -1764,6 +1766,7 @@ Imports System.Math
         For Each NextCell In Waypoint.AllCells
             If NextCell.DirectionSet = False Then
                 Try
+                    LeftCell = Nothing
                     AngleToExit = CSng(3 + TTAMdata.TTAM_rnd.NextDouble * 3)
                     AngleNumber = CInt(Math.PI * 2 / AngleToExit)
                     DirectionSet = False
@@ -1885,7 +1888,7 @@ Imports System.Math
             If NextCell.myZoneCell.Density > Options.Egress.MaxDensity * 0.75 Then Return Nothing
         End If
 
-        If Not DirectWayPoint.CanSeeExit(Me, ExitFrom, NextCell.X, NextCell.Y, aCell.X, aCell.Y) Then Return Nothing
+        If Not DirectWayPoint.CanSeeExit(Me, ExitFrom, NextCell.X + ExitFrom.Position.X, NextCell.Y + ExitFrom.Position.Y, aCell.X + ExitFrom.Position.X, aCell.Y + ExitFrom.Position.Y) Then Return Nothing
 
         Return NextCell
     End Function
@@ -2159,7 +2162,7 @@ NextPerimeterCell:
         DeltaAngle1 = CSng(If(Math.Abs(PlusAngle - aNeighbour.Direction) > PI, 2 * PI - Math.Abs(PlusAngle - aNeighbour.Direction), Math.Abs(PlusAngle - aNeighbour.Direction)))
         DeltaAngle2 = CSng(If(Math.Abs(MinusAngle - aNeighbour.Direction) > PI, 2 * PI - Math.Abs(MinusAngle - aNeighbour.Direction), Math.Abs(MinusAngle - aNeighbour.Direction)))
 
-        If DeltaAngle1 + DeltaAngle2 <= 2 * SameDirectionAngle Then
+        If DeltaAngle1 + DeltaAngle2 <= 2 * SameDirectionAngle + 0.0001 Then
             Return True
         End If
         Return False

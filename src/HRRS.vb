@@ -178,8 +178,8 @@ Imports System.IO
         End With
     End Sub
     ''' <summary>
-    ''' Builds the fire from a tab-separated file of time (s) and HRR (kW) rows. Rows whose first
-    ''' two fields are not numeric, such as headers, are skipped.
+    ''' Builds the fire from a tab-separated file of time (s) and HRR (kW) rows. Rows without two
+    ''' numeric first fields, such as headers and blank lines, are skipped.
     ''' </summary>
     Public Sub GrowFire(ByVal aFilePath As String)
         If My.Computer.FileSystem.FileExists(aFilePath) = False Then
@@ -193,15 +193,15 @@ Imports System.IO
         Dim FT, FV, FTn, FVn As Single
 
 
-        Dim FR As New StreamReader(aFilePath)
-        Do Until FR.EndOfStream
-            temp = Split(FR.ReadLine, vbTab)
-            If IsNumeric(temp(0)) = True And IsNumeric(temp(1)) = True Then
-                AllT.Add(CSng(temp(0)))
-                AllQ.Add(CSng(temp(1)))
-            End If
-        Loop
-        FR.Close()
+        Using FR As New StreamReader(aFilePath)
+            Do Until FR.EndOfStream
+                temp = Split(FR.ReadLine, vbTab)
+                If UBound(temp) > 0 AndAlso IsNumeric(temp(0)) AndAlso IsNumeric(temp(1)) Then
+                    AllT.Add(CSng(temp(0)))
+                    AllQ.Add(CSng(temp(1)))
+                End If
+            Loop
+        End Using
 
         With Me
             ' Defaults apply only when unset: 18000 kJ/kg and 500 kW/m².

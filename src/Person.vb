@@ -124,8 +124,7 @@ Imports BuildingQRARandom.SharpNeatLib.Maths
                                             Egress.Position.X,
                                             Egress.ExitTowards.Position.y,
                                             Egress.Position.Y)
-            ' Distance from the exit origin, capped at the exit width.
-            If Dist_B > Egress.ExitTowards.Width Then Dist_B = Egress.ExitTowards.Width
+            ' Distance from the exit origin. It is projected uncapped; E is capped below.
 
             ' Atan2(dx, dy) measures from the Y axis, matching the Sin/Cos convention used for the
             ' exit's orientation.

@@ -441,9 +441,9 @@ Imports System.Math
                     ' Hyp is the straight distance from V_F's start to the point just placed. It
                     ' is zero if that point coincides with the start.
                     Hyp = (((Position.Z - V_F.Position.Z) ^ 2 + (Position.Y - V_F.Position.Y) ^ 2 + (Position.X - V_F.Position.X) ^ 2) ^ 0.5)
-                    Position.X = V_F.Position.X + ((Position.X - V_T.Position.X) * (V_F.Length / Hyp))
-                    Position.Y = V_F.Position.Y + ((Position.Y - V_T.Position.Y) * (V_F.Length / Hyp))
-                    Position.Z = V_F.Position.Z + ((Position.Z - V_T.Position.Z) * (V_F.Length / Hyp))
+                    Position.X = V_F.Position.X + ((Position.X - V_F.Position.X) * (V_F.Length / Hyp))
+                    Position.Y = V_F.Position.Y + ((Position.Y - V_F.Position.Y) * (V_F.Length / Hyp))
+                    Position.Z = V_F.Position.Z + ((Position.Z - V_F.Position.Z) * (V_F.Length / Hyp))
 
                 End If
 

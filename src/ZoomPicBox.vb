@@ -36,6 +36,7 @@ Public Class ZoomPicBox
     Private Sub UpdateScaleFactor()
         If aImage Is Nothing Then
             AutoScrollMargin = Size
+            AutoScrollMinSize = Size.Empty
         Else
             ' Adding 0.5 rounds to nearest, so a 101-pixel image at zoom 1.5 gives 152.
             AutoScrollMinSize = New Size(CInt(aImage.Width * _zoom + 0.5F), _
@@ -67,6 +68,7 @@ Public Class ZoomPicBox
         AutoScrollPosition.Y / _zoom)
         '"AutoScrollPosition" podzielić przez "_zoom"
         e.Graphics.Transform = aMatrix
+        aMatrix.Dispose()
 
         e.Graphics.InterpolationMode = aInterpolationMode
 

@@ -3,6 +3,11 @@ Public Class frm_DetecionPhasedEgress
     Private Options As TTAMdataCls_00.cls_Options
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        ' Nothing is written until both phased egress boxes hold numbers.
+        If Not IsNumeric(txt_EgressTimePeriod_opt1.Text) Or Not IsNumeric(txt_NumberZones_opt1.Text) Then
+            MsgBox("An input error has been found, please correct", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
 
         With Options.Egress.DetectionSystem
             .isOn = chk_Detection.Checked
@@ -17,8 +22,7 @@ Public Class frm_DetecionPhasedEgress
             .UsePhased = chk_UsePhasedEgress.Checked
             ' EgressOption is left unchanged when this button is not checked.
             If rad_Option1.Checked = True Then .EgressOption = 1
-            ' CInt throws on empty or non-numeric text, and by then the detection settings above
-            ' have already been written. It also rounds, so "12.5" becomes 12.
+            ' CInt rounds, so "12.5" becomes 12.
             .Option1_DelayTime = CInt(txt_EgressTimePeriod_opt1.Text)
             .Option1_FloorsPerEgress = CInt(txt_NumberZones_opt1.Text)
             .Option1_AddPremovement = chk_AddPremoveTime.Checked

@@ -381,7 +381,7 @@ Partial Public Class frm_EditData
 			If DR.Cells(0).Value Is System.DBNull.Value = False AndAlso IsNumeric(DR.Cells(0).Value) Then
 				If DR.Cells(1).Value Is System.DBNull.Value = False AndAlso IsNumeric(DR.Cells(1).Value) Then
 					Point.Add(New PointF(DR.Cells(0).Value, DR.Cells(1).Value))
-					P.Add(New Points(New PointF(DR.Cells(0).Value, DR.Cells(1).Value), DR.Index))
+					P.Add(New Points(New PointF(DR.Cells(0).Value, DR.Cells(1).Value), Point.Count - 1))
 				End If
 			End If
 			
@@ -400,8 +400,8 @@ Partial Public Class frm_EditData
 			' polygon is redrawn.
 			Loading = True
 			If Point.Count > 0 Then
-				' P(0).Index is the grid row index of the point nearest the origin, and it is used
-				' as the starting position in Point.
+				' P(0).Index is the position in Point, before any reversal, of the point nearest the
+				' origin, and it is used as the starting position.
 				Dim j As Integer = P(0).Index
 				
 				For i As Integer = 0 To Point.Count - 1

@@ -494,6 +494,7 @@ Partial Public Class frm_EditData
 			lst_ZoneExits.Items.Add(frm.ExitTo)
 		End If
 
+		frm.Dispose()
 		frm = Nothing
 
 	End Sub
@@ -518,6 +519,7 @@ Partial Public Class frm_EditData
 		End If
 
 		SelectedButton = sender
+		frm.Dispose()
 		frm = Nothing
 
 	End Sub

@@ -84,6 +84,7 @@ Partial Public Class frm_EditData
         If frmEditvents.DialogResult = Windows.Forms.DialogResult.OK Then
             lst_ZoneVentilation.Items.Add(frmEditvents.VentTo)
         End If
+        frmEditvents.Dispose()
         frmEditvents = Nothing
     End Sub
 
@@ -101,6 +102,7 @@ Partial Public Class frm_EditData
         If frmEditExits.DialogResult = Windows.Forms.DialogResult.OK Then
             lst_StairExits.Items.Add(frmEditExits.ExitTo)
         End If
+        frmEditExits.Dispose()
         frmEditExits = Nothing
     End Sub
     Private Sub cmdDelete2_Click(sender As Object, e As EventArgs) Handles cmdDelete2.Click
@@ -117,6 +119,7 @@ Partial Public Class frm_EditData
         If frmEditvents.DialogResult = Windows.Forms.DialogResult.OK Then
             lst_StairVentilation.Items.Add(frmEditvents.VentTo)
         End If
+        frmEditvents.Dispose()
         frmEditvents = Nothing
     End Sub
 
@@ -136,6 +139,7 @@ Partial Public Class frm_EditData
         If frmEditExits.DialogResult = Windows.Forms.DialogResult.OK Then
             lst_LiftExits.Items.Add(frmEditExits.ExitTo)
         End If
+        frmEditExits.Dispose()
         frmEditExits = Nothing
 
     End Sub
@@ -154,6 +158,7 @@ Partial Public Class frm_EditData
         If frmEditvents.DialogResult = Windows.Forms.DialogResult.OK Then
             lst_LiftVentilation.Items.Add(frmEditvents.VentTo)
         End If
+        frmEditvents.Dispose()
         frmEditvents = Nothing
     End Sub
 
@@ -178,12 +183,12 @@ Partial Public Class frm_EditData
             End With
             txtFilePath = FileDialog.FileName
             ' If the image fails to load, the exception is swallowed and the previous AreaImage
-            ' stays.
+            ' and path stay.
             Try
                 If txtFilePath <> "" Then
+                    AreaImage = Image.FromFile(txtFilePath)
                     ' Item 0 is overwritten with the chosen path, and that item is then selected.
                     combo.Items(0) = txtFilePath
-                    AreaImage = Image.FromFile(txtFilePath)
                     ' Clearing the box makes DrawPolygon assign the newly loaded image.
                     aZoomPicBox.Image = Nothing
                 End If
@@ -359,6 +364,8 @@ Partial Public Class frm_EditData
             g.Dispose()
             pnBlueLine.Dispose()
             pnRedLine.Dispose()
+            pnEnclosure.Dispose()
+            pnantiRedLine.Dispose()
         Catch ex As Exception
             ' Any drawing error is only printed to debug output, and the overlay stays partly
             ' drawn.
@@ -446,7 +453,7 @@ Partial Public Class frm_EditData
                     aRow1 = PointsTable.Rows(0)
                     aRow2 = PointsTable.Rows(PointsTable.Rows.Count - 1)
                     For X = 0 To 1
-                        dRow(X) = Format(aRow1(X) + ((aRow2(X) - aRow1(X)) / 2), "#.##")
+                        dRow(X) = Format(aRow1(X) + ((aRow2(X) - aRow1(X)) / 2), "0.##")
                     Next
                 Case Else
                     ' Otherwise the new point is the midpoint between the selected row and the row
@@ -454,7 +461,7 @@ Partial Public Class frm_EditData
                     aRow1 = PointsTable.Rows(RowIndex - 1)
                     aRow2 = PointsTable.Rows(RowIndex)
                     For X = 0 To 1
-                        dRow(X) = Format(aRow1(X) + (aRow2(X) - aRow1(X)) / 2, "#.##")
+                        dRow(X) = Format(aRow1(X) + (aRow2(X) - aRow1(X)) / 2, "0.##")
                     Next
             End Select
             PointsTable.Rows.InsertAt(dRow, RowIndex)
@@ -581,6 +588,7 @@ Partial Public Class frm_EditData
             ' Blockage entries are stored as name(x:y) using the dialog's coordinate text.
             lst_ZoneBlockages.Items.Add(frmEditExits.Blockage + "(" + frmEditExits.txt_x.Text + ":" + frmEditExits.txt_y.Text + ")")
         End If
+        frmEditExits.Dispose()
         frmEditExits = Nothing
     End Sub
     Private Sub cmd_DeleteBlockageClick(sender As Object, e As EventArgs) Handles cmd_deleteBlockage.Click

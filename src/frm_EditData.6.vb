@@ -98,8 +98,8 @@ Partial Public Class frm_EditData
         Dim nodecount As Integer = 0
         NodeIndex = Nothing
 
-        Dim xblock As Integer
-        Dim yblock As Integer
+        Dim xblock As Single
+        Dim yblock As Single
 
         xblock = aZoomPicBox.PointToClient(MousePosition).X
         yblock = aZoomPicBox.PointToClient(MousePosition).Y

@@ -256,14 +256,13 @@ Partial Public Class frm_Main
             DirectX_.Pause = False
         End If
 
-        ' Base resize handling runs only while the form has focus, and its errors are ignored.
-        If Me.ContainsFocus = True Then
-            Try
-                MyBase.OnResize(e)
-            Catch ex As Exception
+        ' Base resize handling lays out the child controls, with or without focus, and its errors
+        ' are ignored.
+        Try
+            MyBase.OnResize(e)
+        Catch ex As Exception
 
-            End Try
-        End If
+        End Try
     End Sub
 
 #End Region

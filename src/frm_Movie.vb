@@ -118,8 +118,8 @@ Public Class frm_Movie
                     If IsNumeric(txt_Rotate_X.Text) Then .Cells(0).Value = txt_Rotate_X.Text
                     If IsNumeric(txt_Rotate_Y.Text) Then .Cells(1).Value = txt_Rotate_Y.Text
                     If IsNumeric(txt_Zoom.Text) Then .Cells(2).Value = txt_Zoom.Text
-                    If IsNumeric(txt_UpDown.Text) Then .Cells(3).Value = txt_UpDown.Text
-                    If IsNumeric(txt_LeftRight.Text) Then .Cells(4).Value = txt_LeftRight.Text
+                    If IsNumeric(txt_LeftRight.Text) Then .Cells(3).Value = txt_LeftRight.Text
+                    If IsNumeric(txt_UpDown.Text) Then .Cells(4).Value = txt_UpDown.Text
                     If IsNumeric(txt_TimeSec.Text) Then .Cells(5).Value = txt_TimeSec.Text
                 End With
             End If
@@ -263,15 +263,15 @@ Public Class frm_Movie
                     nRotateX = CSng(DtCurr(0))       'Next angle
                     nRotateY = CSng(DtCurr(1))       'Next angle
                     nZoom = CSng(DtCurr(2))          'Next zoom
-                    nUpDown = CSng(DtCurr(3))      'Next position
-                    nLeftRight = CSng(DtCurr(4))      'Next position
+                    nLeftRight = CSng(DtCurr(3))      'Next position
+                    nUpDown = CSng(DtCurr(4))      'Next position
 
                     PrevTime = CSng(DtPrev(5))   'Previous time
                     RotateX = CSng(DtPrev(0))       'Previous angle
                     RotateY = CSng(DtPrev(1))       'Previous angle
                     Zoom = CSng(DtPrev(2))          'Previous zoom
-                    UpDown = CSng(DtPrev(3))      'Previous position
-                    LeftRight = CSng(DtPrev(4))      'Previous position
+                    LeftRight = CSng(DtPrev(3))      'Previous position
+                    UpDown = CSng(DtPrev(4))      'Previous position
 
                     'Calc alpha:
                     Alpha = (Time - PrevTime) / (CurrentTime - PrevTime)

@@ -130,7 +130,7 @@ Partial Public Class frm_Options
             .BackColor = Me.lab_Colour.BackColor.ToArgb
             ' The font is rebuilt only when the size changed and the text is numeric. Non-numeric
             ' text leaves the old size and font unchanged.
-            If .TextSize <> Me.txt_TextSize.Text And IsNumeric(Me.txt_TextSize.Text) Then
+            If IsNumeric(Me.txt_TextSize.Text) AndAlso .TextSize <> Me.txt_TextSize.Text Then
                .TextSize = Me.txt_TextSize.Text
                MainForm.txt_Input.Font = New Font(FontFamily.GenericSansSerif, .TextSize)
             End If

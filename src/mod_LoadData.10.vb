@@ -20,7 +20,7 @@ Partial Module mod_LoadData
                     item = Split(Trim(Items(0)), "=")
                     If Not Trim(item(0)) = "TYPE" Then
                         If ChkErrors Then
-                            MsgBox("The first variable (only) should be declared as 'Type' :" & Chr(13) & Items(1), MsgBoxStyle.Critical)
+                            MsgBox("The first variable (only) should be declared as 'Type' :" & Chr(13) & Items(0), MsgBoxStyle.Critical)
                             Return False
                         End If
                     End If
@@ -160,7 +160,7 @@ Partial Module mod_LoadData
                     temp = Split(Trim(rawdata(0)), "=")
                     If Trim(temp(0)) <> "TYPE" Then
                         If ChkErrors = True Then
-                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & rawdata(1), MsgBoxStyle.Critical)
+                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & rawdata(0), MsgBoxStyle.Critical)
                             Return (False)
                         End If
                     End If

@@ -59,7 +59,7 @@ Partial Module mod_LoadData
                 'SplitText are teh spilt of each item.  First one will have variable nam, the rest will have the itme.
                 If (Not Trim(CStr(SplitText(0))) = "TYPE") Then
                     If ChkErrors Then
-                        MsgBox("The first variable (only) should be declared as 'Type': " & vbCr & Text(1), vbCritical)
+                        MsgBox("The first variable (only) should be declared as 'Type': " & vbCr & Text(0), vbCritical)
                         LoadZones = False
                         Exit Function
                     End If
@@ -392,14 +392,14 @@ Partial Module mod_LoadData
                             End If
 
                         Case "PREMOVEMENTTIME", "PRE"
-                            If SplitText(1) IsNot Nothing Then
+                            If SplitText(1) <> "" Then
                                 TempA.AllZones(UBound(TempA.AllZones)).t_preDist = SplitText(1)
                             Else
                                 TempA.AllZones(UBound(TempA.AllZones)).t_preDist = 0 ' no pre movement
                             End If
 
                         Case "WALKINGSPEED"
-                            If SplitText(1) IsNot Nothing Then
+                            If SplitText(1) <> "" Then
                                 TempA.AllZones(UBound(TempA.AllZones)).WalkingSpeedDist = SplitText(1)
                             Else
                                 TempA.AllZones(UBound(TempA.AllZones)).WalkingSpeedDist = 1.4 ' standard walking speed

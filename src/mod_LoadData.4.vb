@@ -30,7 +30,7 @@ Partial Module mod_LoadData
 
                     ' The load stops here only when ChkErrors is set.
                     If Trim(LineType(0)) <> "TYPE" Then
-                        If ChkErrors Then MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & N(1), MsgBoxStyle.Critical) : Return False
+                        If ChkErrors Then MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & N(0), MsgBoxStyle.Critical) : Return False
                     End If
 
                     For Each Chr As Object In N

@@ -39,7 +39,7 @@ Partial Module mod_LoadData
                         ' With ChkErrors off, a line whose first pair is not TYPE is still read
                         ' pair by pair.
                         If ChkErrors = True Then
-                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & rawdata(1), MsgBoxStyle.Critical)
+                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & rawdata(0), MsgBoxStyle.Critical)
                             Return (False)
                         End If
                     End If

@@ -47,7 +47,7 @@ Partial Module mod_LoadData
                     ' previous HRR. This is enforced only when ChkErrors is set.
                     If Not Trim(item(0)) = "TYPE" Then
                         If ChkErrors Then
-                            MsgBox("The first variable (only) should be declared as 'Type' :" & Chr(13) & Items(1), MsgBoxStyle.Critical)
+                            MsgBox("The first variable (only) should be declared as 'Type' :" & Chr(13) & Items(0), MsgBoxStyle.Critical)
                             Return False
                         End If
                     End If

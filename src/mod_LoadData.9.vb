@@ -33,7 +33,7 @@ Partial Module mod_LoadData
                         ' With ChkErrors False the line is still parsed, so its keys go to the
                         ' last exit appended.
                         If ChkErrors = True Then
-                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & ln(1), MsgBoxStyle.Critical)
+                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & ln(0), MsgBoxStyle.Critical)
                             LoadExits = False
                             Exit Function
                         End If

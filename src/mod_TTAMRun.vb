@@ -1269,7 +1269,7 @@ nextiteration:
                                                 Else
                                                     Values &= ", Fuelbed controlled"
                                                 End If
-                                                Values &= ", Maximum mass burn rate (kg/s) =" & .MaxBurnRate
+                                                Values &= ", Maximum mass burn rate (kg/s) =" & .MaxBurnRate & vbCr
 
                                             End If
                                             If .Spk.Availible Then
@@ -1450,8 +1450,8 @@ nextiteration:
                                ByVal TTAMdata As TTAMAnalysis)
 
         'CREATE THE GRAPH X
-        Xvals_A = New Object(CInt(Int(Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk))) {}
-        Yvals_A = New Object(CInt(Int(Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk))) {}
+        Xvals_A = New Object(CInt(Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk)) {}
+        Yvals_A = New Object(CInt(Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk)) {}
 
 
         Try

@@ -9,10 +9,10 @@ Public Class ChartTests
     Private Shared Zones As ComboBox
     Private Shared Values As ComboBox
 
-    Private Shared Function Run() As TTAMAnalysis
+    Private Shared Function Run(Optional ByVal AnalysisTime As Single = 120, Optional ByVal TimeStep As Single = 1) As TTAMAnalysis
         Options = New TTAMdataCls_00.cls_Options
-        Options.Analysis.AnalysisTime = 120
-        Options.Analysis.TimeStepSmk = 1
+        Options.Analysis.AnalysisTime = AnalysisTime
+        Options.Analysis.TimeStepSmk = TimeStep
         Options.General.ShowAnalysisTime = False
         Dim Lines() As String = {
             "<Type = HRR, MaxArea = 4, UseZoneArea = False, HRRperUnitArea = 500, Growing = True, Alpha = Fast, Activation = Time, ActivationValue = 0, L = 30, CalorificValue = 18000, UserData = True, FilePath = , Name = FIRE1>",
@@ -59,6 +59,14 @@ Public Class ChartTests
         frmG_Graph_Load(Chart, Zones, Values, Options, Data)
         Assert.Equal(2, Chart.Graph.GraphPane.CurveList.Count)
         Assert.Equal(Zones.Items(2), Chart.Graph.GraphPane.CurveList(1).Label.Text)
+
+        ' 119 s in 2 s steps rounds to 60 steps, and the chart shows all 61 points.
+        Data = Run(119, 2)
+        Using closer As New MessageCloser
+            frmG_Graph_Load(Chart, Zones, Values, Options, Data)
+            Assert.Equal("", closer.AllText)
+        End Using
+        Assert.Equal(61, Chart.Graph.GraphPane.CurveList(0).Points.Count)
     End Sub
 
     <Fact>

@@ -36,6 +36,17 @@ Public Class EditTests
                                End Sub).Dispose()
         Assert.Contains("<Type = Area, PictureFilePath = , Coordinates = 0*0:10*0:10*5, Scale = 10", box.Text)
         Assert.Contains("Name = Area1>", box.Text)
+
+        ' A blank row above the points leaves them in order, from the one nearest the origin.
+        box = New RichTextBox
+        RunEditor("Area", box, Sub(f)
+                                   f.DataPointsFloor.Rows.Add(DBNull.Value, DBNull.Value)
+                                   For Each p In {New PointF(10, 0), New PointF(10, 5), New PointF(0, 0)}
+                                       f.DataPointsFloor.Rows.Add(p.X, p.Y)
+                                   Next
+                                   f.txt_AreaName.Text = "Area2"
+                               End Sub).Dispose()
+        Assert.Contains("Coordinates = 0*0:10*0:10*5, Scale = 10", box.Text)
     End Sub
 
     <Fact>

@@ -35,6 +35,16 @@ Public Class EgressTests
         For Each p In TTAMAnalysis.People
             Assert.True(p.Egress.CurrentZone.isOutside)
         Next
+
+        ' Someone 3 m out in front of the door's middle heads for its middle.
+        Dim Door As Exits = Room.MyExits(0), Person As Person = TTAMAnalysis.People(0)
+        Dim o As Double = Door.Orintation
+        Person.Egress.ExitTowards = Door
+        Person.Egress.CurrentZone = Room
+        Person.Egress.Position.X = CSng(Door.Position.x + Math.Sin(o) * Door.Width / 2 + Math.Cos(o) * 3)
+        Person.Egress.Position.Y = CSng(Door.Position.y + Math.Cos(o) * Door.Width / 2 - Math.Sin(o) * 3)
+        Person.SetExitPosition()
+        Assert.Equal(0.5, Person.Egress.ExitPosition, 2)
     End Sub
 
     <Fact>

@@ -111,6 +111,14 @@ Public Class FilesTests
             Dim Movie As frm_Movie = App.Movie
             Assert.NotNull(Movie)
             Assert.True(Movie.Visible)
+            ' Add Values stores each camera value under its own column.
+            Movie.cmd_addCameraViewPoint.PerformClick()
+            Movie.data_Camera.CurrentCell = Movie.data_Camera.Rows(0).Cells(0)
+            Movie.txt_LeftRight.Text = "2"
+            Movie.txt_UpDown.Text = "1"
+            Movie.cmd_AddValues.PerformClick()
+            Dim Camera As DataTable = Movie.data_Camera.DataSource
+            Assert.Equal({"2", "1"}, {Camera.Rows(0)("LeftRight"), Camera.Rows(0)("UpDown")})
             Movie.Close()
             Assert.Null(App.Movie)
         End Using

@@ -76,6 +76,18 @@ Public Class OptionsTests
             Assert.Same(Old, SelectedCase.Options)
             Assert.Equal(0.5, SelectedCase.Options.Analysis.TimeStepSmk)
         End Using
+
+        ' The detection and phased egress dialog refuses an empty delay and writes nothing.
+        Dim Options As New TTAMdataCls_00.cls_Options
+        Using Phased As New frm_DetecionPhasedEgress(Options), closer As New MessageCloser
+            Phased.Show()
+            Phased.chk_Detection.Checked = Not Options.Egress.DetectionSystem.isOn
+            Phased.txt_EgressTimePeriod_opt1.Text = ""
+            Phased.OK_Button.PerformClick()
+            Assert.Contains("An input error has been found, please correct", closer.AllText)
+            Assert.True(Phased.Visible)
+            Assert.NotEqual(Phased.chk_Detection.Checked, Options.Egress.DetectionSystem.isOn)
+        End Using
     End Sub
 
     <Fact>

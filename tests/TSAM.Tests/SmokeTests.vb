@@ -28,6 +28,26 @@ Public Class SmokeTests
     End Function
 
     <Fact>
+    Public Sub FireFile_SkipsBlankAndHeaderRows()
+        IO.File.WriteAllText("HRRFILE.TXT", "Time" & vbTab & "HRR" & vbLf & vbLf & "0" & vbTab & "0" & vbLf & "60" & vbTab & "1000" & vbLf & "300" & vbTab & "1000" & vbLf)
+        Options = New TTAMdataCls_00.cls_Options
+        Options.Analysis.AnalysisTime = 300
+        Options.Analysis.TimeStepSmk = 1
+        Dim Lines() As String = {
+            "<Type = HRR, MaxArea = 4, UseZoneArea = False, HRRperUnitArea = 500, Activation = Time, ActivationValue = 0, CalorificValue = 18000, UserData = False, FilePath = HRRFILE.TXT, Name = FIRE1>",
+            "<Type = Area, PictureFilePath = , Coordinates = 0*0:10*0:10*10:0*10, Scale = 1, OffsetX = 0, OffsetY = 0, Name = AREA1>",
+            "<Type = Floor, Area = AREA1, Height = 3, Origin = 0:0:0, HRR = FIRE1, Name = ROOM>"}
+        Using closer As New MessageCloser
+            Data = Load_Data(Options, Lines, False, 0)
+            Assert.Equal("", InitaliseZones(True, Options, Data))
+            Assert.Equal("", closer.AllText)
+        End Using
+        Dim Fire = Data.AllZones.First(Function(z) UCase(z.Name) = "ROOM").MyHRR
+        Assert.Equal(500, Fire.Fire(29).Q, 1)
+        Assert.Equal(1000, Fire.Fire(200).Q, 1)
+    End Sub
+
+    <Fact>
     Public Sub ClosedRoom_LayerGetsHotterAndLower()
         Dim Room = Run("", "")
         Assert.Equal(Room.Height, Room.smk(0).m)

@@ -8,4 +8,14 @@ Public Class StartTests
             Assert.Contains("expired", closer.AllText)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub MainWindow_ResizedWithoutFocus_StillLaysOut()
+        Using main = StartMain()
+            Dim Raised As Boolean
+            AddHandler main.Resize, Sub() Raised = True
+            main.Width += 100
+            Assert.True(Raised)
+        End Using
+    End Sub
 End Class

@@ -33,6 +33,9 @@ Public Class View3DTests
         Dim f = NewMain()
         f.pic_DirectX.Size = New Size(400, 300)
         f.DirectX_ = New DirectXClass(f, f.pic_DirectX, f.cmb_GraphicZones, f.trk_Time, f.num_ExitNumber, f.num_Person, f.cmbShowCellPaths, f.NumX_Int, f.NumY_Int, f.trk_Clipper, DirectXClass.ProgramType_.TTAM, SelectedCase.Options)
+        ' In TSAM mode no person mesh is loaded, and the shared materials are still set up.
+        Dim Field = Function(name As String) GetType(DirectXClass).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f.DirectX_)
+        Assert.Equal(CType(Field("StairColor"), Color), CType(Field("StairMaterial"), Material).Diffuse)
         Dim Options = SelectedCase.Options
         Options.Analysis.AnalysisTime = 120
         Options.Analysis.TimeStepSmk = 1
