@@ -534,29 +534,29 @@ Public Class DirectXClass
         Dim X_locn As Single = Options.General.GridAxis(0).Location
         Dim Y_locn As Single = Options.General.GridAxis(1).Location
         Dim Z_locn As Single = Options.General.GridAxis(2).Location
-        ' Line lengths per axis: d(0) along X, d(1) along Y, d(2) in height.
-        Dim d() As Single = {AxisLimit.X.max - AxisLimit.X.min, AxisLimit.Y.max - AxisLimit.Y.min, AxisLimit.Z.max - AxisLimit.Z.min}
+        ' Line lengths per axis: LineLengths(0) along X, LineLengths(1) along Y, LineLengths(2) in height.
+        Dim LineLengths() As Single = {AxisLimit.X.max - AxisLimit.X.min, AxisLimit.Y.max - AxisLimit.Y.min, AxisLimit.Z.max - AxisLimit.Z.min}
         If Options.General.AllAxisOnOff Then
             For i As Integer = 0 To 2
                 Select Case i
                     Case 0
                         If Options.General.GridAxis(0).AxisOnOff Then
                             ' Lines Y
-                            For Y As Single = AxisLimit.X.min To Max(AxisLimit.X.max, 0) Step Grid
+                            For X As Single = AxisLimit.X.min To Max(AxisLimit.X.max, 0) Step Grid
                                 ' -AxisLimit.Y.Mid is the centre of the Y range (limits 0 to 20
                                 ' give 10), so each line is centred on the building. X_locn sets
                                 ' the height of this plane.
-                                device.Transform.World = DXMatrix(0.1, 0.1, d(1), 0, 0, 0, 0, 0, 0, Y, X_locn, -AxisLimit.Y.Mid)
-                                If Y >= 0 Then
+                                device.Transform.World = DXMatrix(0.1, 0.1, LineLengths(1), 0, 0, 0, 0, 0, 0, X, X_locn, -AxisLimit.Y.Mid)
+                                If X >= 0 Then
                                     device.Material = Materials_(11)
                                 Else
                                     device.Material = Materials_(2)
                                 End If
                                 Axis.DrawSubset(0)
                             Next
-                            For Z As Single = AxisLimit.Y.min To Max(AxisLimit.Y.max, 0) Step Grid
-                                device.Transform.World = DXMatrix(d(0), 0.1, 0.1, 0, 0, 0, 0, 0, 0, -AxisLimit.X.Mid, X_locn, Z)
-                                If Z >= 0 Then
+                            For Y As Single = AxisLimit.Y.min To Max(AxisLimit.Y.max, 0) Step Grid
+                                device.Transform.World = DXMatrix(LineLengths(0), 0.1, 0.1, 0, 0, 0, 0, 0, 0, -AxisLimit.X.Mid, X_locn, Y)
+                                If Y >= 0 Then
                                     device.Material = Materials_(11)
                                 Else
                                     device.Material = Materials_(2)
@@ -568,11 +568,11 @@ Public Class DirectXClass
                     Case 1
                         If Options.General.GridAxis(1).AxisOnOff Then
                             ' Lines Y
-                            For X As Single = AxisLimit.Y.min To Max(AxisLimit.Y.max, 0) Step Grid
+                            For Y As Single = AxisLimit.Y.min To Max(AxisLimit.Y.max, 0) Step Grid
 
-                                device.Transform.World = DXMatrix(0.1, d(2), 0.1, 0, 0, 0, 0, 0, 0, Y_locn, -AxisLimit.Z.Mid, X)
+                                device.Transform.World = DXMatrix(0.1, LineLengths(2), 0.1, 0, 0, 0, 0, 0, 0, Y_locn, -AxisLimit.Z.Mid, Y)
 
-                                If X >= 0 Then
+                                If Y >= 0 Then
                                     device.Material = Materials_(11)
                                 Else
                                     device.Material = Materials_(2)
@@ -580,9 +580,9 @@ Public Class DirectXClass
                                 Axis.DrawSubset(0)
                             Next
                             ' Lines Z
-                            For X As Single = AxisLimit.Z.min To Max(AxisLimit.Z.max, 0) Step Grid
-                                device.Transform.World = DXMatrix(0.1, 0.1, d(1), 0, 0, 0, 0, 0, 0, Y_locn, X, -AxisLimit.Y.Mid)
-                                If X >= 0 Then
+                            For Z As Single = AxisLimit.Z.min To Max(AxisLimit.Z.max, 0) Step Grid
+                                device.Transform.World = DXMatrix(0.1, 0.1, LineLengths(1), 0, 0, 0, 0, 0, 0, Y_locn, Z, -AxisLimit.Y.Mid)
+                                If Z >= 0 Then
                                     device.Material = Materials_(11)
                                 Else
                                     device.Material = Materials_(2)
@@ -592,9 +592,9 @@ Public Class DirectXClass
                         End If
                     Case 2
                         If Options.General.GridAxis(2).AxisOnOff Then 'lInes X
-                            For Y As Single = AxisLimit.Z.min To Max(AxisLimit.Z.max, 0) Step Grid
-                                device.Transform.World = DXMatrix(d(0), 0.1, 0.1, 0, 0, 0, 0, 0, 0, -AxisLimit.X.Mid, Y, Z_locn)
-                                If Y >= 0 Then
+                            For Z As Single = AxisLimit.Z.min To Max(AxisLimit.Z.max, 0) Step Grid
+                                device.Transform.World = DXMatrix(LineLengths(0), 0.1, 0.1, 0, 0, 0, 0, 0, 0, -AxisLimit.X.Mid, Z, Z_locn)
+                                If Z >= 0 Then
                                     device.Material = Materials_(11)
                                 Else
                                     device.Material = Materials_(2)
@@ -602,10 +602,10 @@ Public Class DirectXClass
                                 Axis.DrawSubset(0)
                             Next
                             ' Lines Y
-                            MatrixScale = Microsoft.DirectX.Matrix.Scaling(0.1, d(2), 0.1)
-                            For Z As Single = AxisLimit.X.min To Max(AxisLimit.X.max, 0) Step Grid
-                                device.Transform.World = DXMatrix(0.1, d(2), 0.1, 0, 0, 0, 0, 0, 0, Z, -AxisLimit.Z.Mid, Z_locn)
-                                If Z >= 0 Then
+                            MatrixScale = Microsoft.DirectX.Matrix.Scaling(0.1, LineLengths(2), 0.1)
+                            For X As Single = AxisLimit.X.min To Max(AxisLimit.X.max, 0) Step Grid
+                                device.Transform.World = DXMatrix(0.1, LineLengths(2), 0.1, 0, 0, 0, 0, 0, 0, X, -AxisLimit.Z.Mid, Z_locn)
+                                If X >= 0 Then
                                     device.Material = Materials_(11)
                                 Else
                                     device.Material = Materials_(2)
@@ -744,13 +744,13 @@ Public Class DirectXClass
                                 device.Material = PersonMaterial
                             Case 3
                                 'Jacket
-                                Dim tempdouble As Single = Person.General.TrouserColour
-                                If tempdouble < 0.33333333F Then
+                                Dim TrouserColour As Single = Person.General.TrouserColour
+                                If TrouserColour < 0.33333333F Then
                                     'Darkblue
                                     pR = 150
                                     pG = 200 * Person.General.TrouserColour
                                     pB = 200 * Person.General.TrouserColour
-                                ElseIf tempdouble > 0.66666667F Then
+                                ElseIf TrouserColour > 0.66666667F Then
                                     pR = 255 * (Person.General.TrouserColour - 0.6666666666666666)
                                     pG = 255 * (Person.General.TrouserColour - 0.6666666666666666)
                                     pB = 255 * (Person.General.TrouserColour - 0.6666666666666666)
@@ -811,7 +811,7 @@ Public Class DirectXClass
         Dim Material As Material
         Dim Orient As Integer
         Dim AngFlip As Single
-        Dim Grid As Integer = 100
+        Dim Deviation As Integer = 100
         For Each e As Exits In Zone.MyExits
             If Not e Is Nothing Then
                 With e
@@ -824,7 +824,7 @@ Public Class DirectXClass
                                 str = .Name & " : Density " & Format(.t(t).Density, "#.##") & "p/m2 : FlowRateSought " & Format(.t(t).Flowrate, "#.##") & "p/m/s: FlowRateActual " & Format(.t(t).FlowrateActual, "#.##") & "p(in time step)"
                                 ' A text mesh is built and disposed for each label on every frame.
                                 ' 100 is the curve deviation and 0.1 the extrusion depth.
-                                ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Grid, 0.1)
+                                ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Deviation, 0.1)
 
                                 ' Labels are centred by assuming about 0.4 units per character, so
                                 ' a 50-character label shifts left by 10. The labels stack at 2.5
@@ -835,7 +835,7 @@ Public Class DirectXClass
                                 ExitInfo.DrawSubset(0)
                                 ExitInfo.Dispose()
                                 str = .AllocationType
-                                ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Grid, 0.1)
+                                ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Deviation, 0.1)
                                 device.Transform.World = DXMatrix(1, 1, 1, 0, 0, 0, 0, 0, 0, .Position.x, .Position.z + 2.5, .Position.y + (.Width / 2))
                                 If .t(t).Off_t Then
                                     device.Material = Materials_(2)
@@ -846,7 +846,7 @@ Public Class DirectXClass
                                 ExitInfo.Dispose()
                                 If .ExitToAllocate <> "" Then
                                     str = .ExitToAllocate
-                                    ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Grid, 0.1)
+                                    ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Deviation, 0.1)
                                     device.Transform.World = DXMatrix(1, 1, 1, 0, 0, 0, 0, 0, 0, .Position.x, .Position.z + 3.5, .Position.y + (.Width / 2))
                                     device.Material = Materials_(2)
                                     ExitInfo.DrawSubset(0)
@@ -887,13 +887,13 @@ Public Class DirectXClass
                         Else
                             If Options.General.RenderExitData Then
                                 str = .Name & " : Density " & Format(.t(t).Density, "#.##") & "p/m2 : Flowrate " & Format(.t(t).Flowrate, "#.##") & "p/m/s"
-                                ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Grid, 0.1)
+                                ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Deviation, 0.1)
                                 device.Transform.World = DXMatrix(1, 1, 1, 0, 0, 0, -(str.Length * 0.4) / 2, 0, 0, .Position.x + (.Width / 2), .Position.z + 4.5, .Position.y)
                                 device.Material = Materials_(10)
                                 ExitInfo.DrawSubset(0)
                                 ExitInfo.Dispose()
                                 str = .AllocationType
-                                ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Grid, 0.1)
+                                ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Deviation, 0.1)
                                 device.Transform.World = DXMatrix(1, 1, 1, 0, 0, 0, 0, 0, 0, .Position.x + (.Width / 2), .Position.z + 2.5, .Position.y)
                                 If .t(t).Off_t Then
                                     device.Material = Materials_(2)
@@ -904,7 +904,7 @@ Public Class DirectXClass
                                 ExitInfo.Dispose()
                                 If .ExitToAllocate <> "" Then
                                     str = .ExitToAllocate
-                                    ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Grid, 0.1)
+                                    ExitInfo = Mesh.TextFromFont(device, ExitFont, str, Deviation, 0.1)
                                     device.Transform.World = DXMatrix(1, 1, 1, 0, 0, 0, 0, 0, 0, .Position.x + (.Width / 2), .Position.z + 3.5, .Position.y)
                                     device.Material = Materials_(2)
                                     ExitInfo.DrawSubset(0)
@@ -963,29 +963,26 @@ Public Class DirectXClass
         If aZone.LiftCar Or aZone.Type = Zones.ZoneType.Ramp Then Exit Sub
 
         If aZone.MyArea.WallCoordinates Is Nothing Then Exit Sub
-        Dim Cord2_ As Single
-        Dim Cord1_ As Single, Cord0_ As Single, Angle_ As Single
-        Dim Cord4_ As Single, Cord3_ As Single, Length_ As Single
+        Dim StartY_ As Single, StartX_ As Single, Angle_ As Single
+        Dim EndY_ As Single, EndX_ As Single, Length_ As Single
         For Each WallCoords As List(Of Areas.Coordinate) In aZone.MyArea.WallCoordinates
             For i As Integer = 0 To WallCoords.Count - 2
-                Cord0_ = WallCoords(i).X
-                Cord1_ = WallCoords(i).Y
-                Cord3_ = WallCoords(i + 1).X
-                Cord4_ = WallCoords(i + 1).Y
+                StartX_ = WallCoords(i).X
+                StartY_ = WallCoords(i).Y
+                EndX_ = WallCoords(i + 1).X
+                EndY_ = WallCoords(i + 1).Y
                 ' Distance takes the X pair, then the Y pair, then the Z pair.
-                Length_ = Distance(Cord0_, Cord3_, Cord1_, Cord4_, 0, 0)
+                Length_ = Distance(StartX_, EndX_, StartY_, EndY_, 0, 0)
                 WorldMatix = Matrix.Scaling(0.1, aZone.Height * 0.8, Length_)
                 ' Shifting by -Length / 2 puts one end of the box at the origin, so after
                 ' placement it starts at point i.
                 WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(0, 0, -Length_ / 2))
                 ' Atan2 of the offset from point i+1 to point i turns the box's +Z onto that
                 ' direction. The box lies along -Z, so it reaches back to point i+1.
-                Cord2_ = Math.Atan2(Cord0_ - Cord3_, Cord1_ - Cord4_)
-
-                Angle_ = Cord2_
+                Angle_ = Math.Atan2(StartX_ - EndX_, StartY_ - EndY_)
 
                 WorldMatix = Matrix.Multiply(WorldMatix, Matrix.RotationY(Angle_))
-                WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(aZone.Position.X + Cord0_ + LookAt.X.Mid, aZone.Position.Z + LookAt.Z.Mid + (aZone.Height / 2), LookAt.Y.Mid + Cord1_ + aZone.Position.Y))
+                WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(aZone.Position.X + StartX_ + LookAt.X.Mid, aZone.Position.Z + LookAt.Z.Mid + (aZone.Height / 2), LookAt.Y.Mid + StartY_ + aZone.Position.Y))
                 WorldMatix = Matrix.Multiply(WorldMatix, Matrix.RotationYawPitchRoll(SpinX, SpinY, 0))
                 WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(LookAt.X.Mid * LeftRight, LookAt.Z.Mid * UpDown, 0))
 
@@ -1257,45 +1254,43 @@ Public Class DirectXClass
     End Sub
     Private Sub DrawRamps(ByVal Zone As Zones)
         'Ramps
-        Dim AngFlyHorz As Single = -Math.PI * 2 * (Zone.SpinHorz / 360)
-        Dim AngFlyVert As Single = Math.PI * 2 * (Zone.SpinVert / 360)
+        Dim AngFlyHorz As Single = -PI2 * (Zone.SpinHorz / 360)
+        Dim AngFlyVert As Single = PI2 * (Zone.SpinVert / 360)
         If Not Zone.isOutside Then
             If Zone.Type = Zones.ZoneType.Ramp Then
                 'Work out grad of ramp. if loops >1 deal with it differently
                 '/////////////////////////////////////////////////////////
                 If Math.Abs(Zone.Loops) > 0 Then
-                    Dim tempDouble2, tempDouble1, tempDouble3, tempDouble4, GradBot As Single
+                    Dim PlanLength, RampAngle, SegmentLength, GradBot As Single
                     'work out angle of ramp:
-                    tempDouble1 = Math.PI * 2 * (Zone.SpinVert / 360)
-                    'initial length
-                    tempDouble4 = Zone.Length
+                    RampAngle = PI2 * (Zone.SpinVert / 360)
                     'initial adjusted length
-                    tempDouble2 = (tempDouble4 * Math.Cos(tempDouble1))
+                    PlanLength = (Zone.Length * Math.Cos(RampAngle))
                     'work out grad
-                    GradBot = tempDouble2 / Zone.Loops / Math.PI / 2
+                    GradBot = PlanLength / Zone.Loops / Math.PI / 2
                     'sub zones scale
-                    tempDouble3 = (Int(Zone.Length) + 1) / Zone.Length
+                    SegmentLength = (Int(Zone.Length) + 1) / Zone.Length
 
                     '/////////////////////////////////////////////////////////
                     For i As Integer = 0 To (Int(Zone.Length) - 1)
                         ' Segment i is turned by its share of the loops. With 20 segments and one
                         ' loop, each step is 18 degrees, offset by the horizontal angle.
-                        Dim tempdouble8 As Single = ((Math.PI * 2 * (Zone.Loops) * (i / Int(Zone.Length))) - AngFlyHorz)
-                        WorldMatix = Matrix.Scaling(tempDouble3, Zone.Height, Zone.Width)
-                        WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(tempDouble3 / 2, Zone.Height / 2, Zone.Width / 2))
+                        Dim SegmentAngle As Single = ((PI2 * (Zone.Loops) * (i / Int(Zone.Length))) - AngFlyHorz)
+                        WorldMatix = Matrix.Scaling(SegmentLength, Zone.Height, Zone.Width)
+                        WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(SegmentLength / 2, Zone.Height / 2, Zone.Width / 2))
                         ' Moving by half the size before rotating and back afterwards turns each
                         ' segment about its minimum corner rather than its centre.
-                        WorldMatix = Matrix.Multiply(WorldMatix, Matrix.RotationYawPitchRoll(tempdouble8, 0, 0))
-                        WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(-tempDouble3 / 2, -Zone.Height / 2, -Zone.Width / 2))
+                        WorldMatix = Matrix.Multiply(WorldMatix, Matrix.RotationYawPitchRoll(SegmentAngle, 0, 0))
+                        WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(-SegmentLength / 2, -Zone.Height / 2, -Zone.Width / 2))
                         'move in x
-                        Dim tempdouble5, tempdouble6, tempdouble7 As Single
+                        Dim CircleOffsetX, CircleOffsetY, Rise As Single
                         ' The sine and cosine offsets place segments on the circle, and
                         ' subtracting the radius puts angle 0 at the zone position. Each segment
                         ' rises by sin(SpinVert) times its distance along the ramp.
-                        tempdouble5 = (Math.Sin(tempdouble8)) * GradBot
-                        tempdouble6 = ((Math.Cos(tempdouble8) * GradBot) - GradBot)
-                        tempdouble7 = (Math.Sin(AngFlyVert) * i * tempDouble3)
-                        WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(Zone.Position.X + (tempDouble3 / 2) + LookAt.X.Mid + tempdouble5, Zone.Position.Z + LookAt.Z.Mid + (Zone.Height / 2) + tempdouble7, LookAt.Y.Mid + (Zone.Width / 2) + Zone.Position.Y + tempdouble6))
+                        CircleOffsetX = (Math.Sin(SegmentAngle)) * GradBot
+                        CircleOffsetY = ((Math.Cos(SegmentAngle) * GradBot) - GradBot)
+                        Rise = (Math.Sin(AngFlyVert) * i * SegmentLength)
+                        WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(Zone.Position.X + (SegmentLength / 2) + LookAt.X.Mid + CircleOffsetX, Zone.Position.Z + LookAt.Z.Mid + (Zone.Height / 2) + Rise, LookAt.Y.Mid + (Zone.Width / 2) + Zone.Position.Y + CircleOffsetY))
 
 
                         WorldMatix = Matrix.Multiply(WorldMatix, Matrix.RotationYawPitchRoll(SpinX, SpinY, 0))
@@ -1423,8 +1418,7 @@ Public Class DirectXClass
                                         WorldMatix = Matrix.Multiply(WorldMatix, Matrix.Translation(LookAt.X.Mid * LeftRight, LookAt.Z.Mid * UpDown, 0))
 
                                         device.Transform.World = WorldMatix
-                                        Dim IOffset As Integer = CInt(8 - i)
-                                        device.Material = Materials_(IOffset)
+                                        device.Material = Materials_(8 - i)
                                         VentFlow.DrawSubset(0)
                                     Next
                                 End If
@@ -1705,11 +1699,11 @@ Public Class DirectXClass
     ''' </summary>
     Public Sub Meshes_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 
-        Dim ChangeX, ChangeY, ChangeZoom, ChangeRota As Single
+        Dim ChangeX, ChangeY, ChangeZoom, ChangeUpDown As Single
         ChangeX = 0.025
         ChangeY = 0.025
         ChangeZoom = 0.025
-        ChangeRota = 0.025
+        ChangeUpDown = 0.025
 
         If e.Button = MouseButtons.Left And sender.ModifierKeys = Keys.None Then
             ' Spin compares screen positions, which are updated on every move. The other branches
@@ -1742,12 +1736,12 @@ Public Class DirectXClass
             MouseLastY = e.Y
             MouseLastX = e.X
         End If
-        ' 196608 is Keys.Shift Or Keys.Control: this pair raises or lowers the view by 1.25 per
+        ' Shift and Control together raise or lower the view by 1.25 per
         ' event and also pans.
-        If e.Button = MouseButtons.Left And sender.ModifierKeys = 196608 Then
+        If e.Button = MouseButtons.Left And sender.ModifierKeys = (Keys.Shift Or Keys.Control) Then
             '                    UpDown
-            If MouseLastY > e.Y Then UpDown += ChangeRota * 50
-            If MouseLastY < e.Y Then UpDown -= ChangeRota * 50
+            If MouseLastY > e.Y Then UpDown += ChangeUpDown * 50
+            If MouseLastY < e.Y Then UpDown -= ChangeUpDown * 50
             'left right
             If MouseLastX > e.X Then LeftRight -= ChangeX
             If MouseLastX < e.X Then LeftRight += ChangeX
@@ -1756,8 +1750,8 @@ Public Class DirectXClass
         End If
         If e.Button = MouseButtons.Left And sender.ModifierKeys = Keys.Alt Then
             'up down
-            If MouseLastY > e.Y Then UpDown += ChangeRota * 50
-            If MouseLastY < e.Y Then UpDown -= ChangeRota * 50
+            If MouseLastY > e.Y Then UpDown += ChangeUpDown * 50
+            If MouseLastY < e.Y Then UpDown -= ChangeUpDown * 50
             MouseLastY = e.Y
             MouseLastX = e.X
         End If
@@ -1770,11 +1764,11 @@ Public Class DirectXClass
     ''' Shift reversing them. BuildingQRA always redraws all zones.
     ''' </summary>
     Private Sub QRA_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        Dim ChangeX, ChangeY, ChangeZoom, ChangeRota As Single
+        Dim ChangeX, ChangeY, ChangeZoom, ChangeUpDown As Single
         ChangeX = 0.025
         ChangeY = 0.025
         ChangeZoom = 0.025
-        ChangeRota = 0.025
+        ChangeUpDown = 0.025
         Select Case e.KeyCode
             Case Keys.Left
                 SpinX += ChangeX
@@ -1792,9 +1786,9 @@ Public Class DirectXClass
                 LeftRight += ChangeX
 
             Case Keys.Q
-                UpDown -= ChangeRota * 50
+                UpDown -= ChangeUpDown * 50
             Case Keys.A
-                UpDown += ChangeRota * 50
+                UpDown += ChangeUpDown * 50
 
             Case Keys.Add
                 If e.Modifiers = Keys.Shift Then

@@ -152,20 +152,19 @@ Public Class ExitCell
     ''' 90.
     ''' </summary>
     Public Function chkAngle(ByVal aCell As ExitCell) As Single
-        Dim Newangle As Single = CSng((Math.Atan2((aCell.X - X), (aCell.Y - Y))) / (Math.PI / 180))
-        Return Newangle
+        Return CSng((Math.Atan2((aCell.X - X), (aCell.Y - Y))) / (Math.PI / 180))
     End Function
 
     ''' <summary>
     ''' Sorts by TD, lowest first. A NaN TD matches no branch and returns 0, so it compares equal to
     ''' everything.
     ''' </summary>
-    Public Function SortNeighboursByTD(ByVal X As ExitCell, ByVal Y As ExitCell) As Integer
-        If Y.TD = X.TD Then
+    Public Function SortNeighboursByTD(ByVal A As ExitCell, ByVal B As ExitCell) As Integer
+        If B.TD = A.TD Then
             Return 0
-        ElseIf Y.TD < X.TD Then
+        ElseIf B.TD < A.TD Then
             Return 1
-        ElseIf Y.TD > X.TD Then
+        ElseIf B.TD > A.TD Then
             Return -1
         End If
     End Function
@@ -173,24 +172,24 @@ Public Class ExitCell
     ''' Sorts by occupant count, fewest first. Both cells need a myZoneCell whose People list
     ''' exists.
     ''' </summary>
-    Public Function SortNeighboursByPopulation(ByVal X As ExitCell, ByVal Y As ExitCell) As Integer
-        If Y.myZoneCell.People.Count = X.myZoneCell.People.Count Then
+    Public Function SortNeighboursByPopulation(ByVal A As ExitCell, ByVal B As ExitCell) As Integer
+        If B.myZoneCell.People.Count = A.myZoneCell.People.Count Then
             Return 0
-        ElseIf Y.myZoneCell.People.Count < X.myZoneCell.People.Count Then
+        ElseIf B.myZoneCell.People.Count < A.myZoneCell.People.Count Then
             Return 1
-        ElseIf Y.myZoneCell.People.Count > X.myZoneCell.People.Count Then
+        ElseIf B.myZoneCell.People.Count > A.myZoneCell.People.Count Then
             Return -1
         End If
     End Function
     ''' <summary>
     ''' Sorts by the value drawn once in the constructor, giving each cell a fixed random place.
     ''' </summary>
-    Public Function SortNeighboursByRnd(ByVal X As ExitCell, ByVal Y As ExitCell) As Integer
-        If Y.rndValue = X.rndValue Then
+    Public Function SortNeighboursByRnd(ByVal A As ExitCell, ByVal B As ExitCell) As Integer
+        If B.rndValue = A.rndValue Then
             Return 0
-        ElseIf Y.rndValue < X.rndValue Then
+        ElseIf B.rndValue < A.rndValue Then
             Return 1
-        ElseIf Y.rndValue > X.rndValue Then
+        ElseIf B.rndValue > A.rndValue Then
             Return -1
         End If
     End Function

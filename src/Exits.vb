@@ -73,7 +73,7 @@ Imports System.Math
 
         Public Shared Function LineIntersection(ByVal start1 As Areas.VerticeData, ByVal end1 As Areas.VerticeData, ByVal start2 As Areas.VerticeData, ByVal end2 As Areas.VerticeData) As Boolean
 
-            Dim D As Single = CSng((end1.X - start1.X) * (end2.Y - start2.Y) - (end1.Y - start1.Y) * (end2.X - start2.X))
+            Dim D As Single = (end1.X - start1.X) * (end2.Y - start2.Y) - (end1.Y - start1.Y) * (end2.X - start2.X)
             Dim NA, NB As Single
             Dim MuA, MuB As Single
             Dim Crossing As Areas.VerticeData
@@ -81,8 +81,8 @@ Imports System.Math
 
             If D = 0 Then Return False
 
-            NA = CSng((start1.Y - start2.Y) * (end2.X - start2.X) - (start1.X - start2.X) * (end2.Y - start2.Y))
-            NB = CSng((start1.Y - start2.Y) * (end1.X - start1.X) - (start1.X - start2.X) * (end1.Y - start1.Y))
+            NA = (start1.Y - start2.Y) * (end2.X - start2.X) - (start1.X - start2.X) * (end2.Y - start2.Y)
+            NB = (start1.Y - start2.Y) * (end1.X - start1.X) - (start1.X - start2.X) * (end1.Y - start1.Y)
 
             MuA = NA / D
             MuB = NB / D
@@ -110,8 +110,8 @@ Imports System.Math
             Dim NextVertice As Integer
             Dim p1 As Areas.VerticeData
             Dim p2 As Areas.VerticeData
-            Dim Cell As Areas.VerticeData = New Areas.VerticeData(X_Exit, Y_Exit)
-            Dim Exit_ As Areas.VerticeData = New Areas.VerticeData(X_Cell, Y_Cell)
+            Dim ExitPoint As Areas.VerticeData = New Areas.VerticeData(X_Exit, Y_Exit)
+            Dim CellPoint As Areas.VerticeData = New Areas.VerticeData(X_Cell, Y_Cell)
 
             For i As Integer = 0 To aZone.AreaPolygonWithBlockages.Count - 1
                 If i < aZone.AreaPolygonWithBlockages.Count - 1 Then
@@ -124,8 +124,8 @@ Imports System.Math
                 p2 = New Areas.VerticeData(aZone.AreaPolygonWithBlockages(NextVertice).X + aZone.Position.X, aZone.AreaPolygonWithBlockages(NextVertice).Y + aZone.Position.Y)
                 ' Edges whose line passes through the point given as X_Exit, Y_Exit are skipped,
                 ' so the wall that point sits on cannot block its own sight line.
-                If Not AreaIsNill(aZone, p1, p2, Cell) Then
-                    If LineIntersection(Exit_, Cell, p1, p2) Then Return False
+                If Not AreaIsNill(aZone, p1, p2, ExitPoint) Then
+                    If LineIntersection(CellPoint, ExitPoint, p1, p2) Then Return False
                 End If
             Next
 
@@ -136,8 +136,8 @@ Imports System.Math
                             NextVertice = j + 1
                             p1 = New Areas.VerticeData(Wall(j).X + aZone.Position.X, Wall(j).Y + aZone.Position.Y)
                             p2 = New Areas.VerticeData(Wall(NextVertice).X + aZone.Position.X, Wall(NextVertice).Y + aZone.Position.Y)
-                            If Not AreaIsNill(aZone, p1, p2, Cell) Then
-                                If LineIntersection(Exit_, Cell, p1, p2) Then Return False
+                            If Not AreaIsNill(aZone, p1, p2, ExitPoint) Then
+                                If LineIntersection(CellPoint, ExitPoint, p1, p2) Then Return False
                             End If
                         Next
                     Next
@@ -150,8 +150,8 @@ Imports System.Math
                         NextVertice = j + 1
                         p1 = New Areas.VerticeData(Wall(j).X + aZone.Position.X, Wall(j).Y + aZone.Position.Y)
                         p2 = New Areas.VerticeData(Wall(NextVertice).X + aZone.Position.X, Wall(NextVertice).Y + aZone.Position.Y)
-                        If Not AreaIsNill(aZone, p1, p2, Cell) Then
-                            If LineIntersection(Exit_, Cell, p1, p2) Then Return False
+                        If Not AreaIsNill(aZone, p1, p2, ExitPoint) Then
+                            If LineIntersection(CellPoint, ExitPoint, p1, p2) Then Return False
                         End If
                     Next
                 Next
@@ -163,7 +163,7 @@ Imports System.Math
 
         Private Function Sub_AreaLimits(ByVal Area As List(Of Areas.VerticeData)) As PointF()
             Dim Temp As List(Of Areas.VerticeData)
-            Dim Temp2 As New List(Of PointF)
+            Dim Corners As New List(Of PointF)
 
             Dim MinX, MaxX, MinY, MaxY As Double
 
@@ -174,12 +174,12 @@ Imports System.Math
             MinY = Temp(0).Y : MaxY = Temp(Temp.Count - 1).Y
 
             Temp = Nothing
-            Temp2.Add(New PointF(MinX, MinY))
-            Temp2.Add(New PointF(MinX, MaxY))
-            Temp2.Add(New PointF(MaxX, MaxY))
-            Temp2.Add(New PointF(MaxX, MinY))
+            Corners.Add(New PointF(MinX, MinY))
+            Corners.Add(New PointF(MinX, MaxY))
+            Corners.Add(New PointF(MaxX, MaxY))
+            Corners.Add(New PointF(MaxX, MinY))
 
-            Return Temp2.ToArray
+            Return Corners.ToArray
 
         End Function
 
@@ -263,11 +263,11 @@ Imports System.Math
         Dim Z_to As Single
     End Structure
 
-    Public Sub New(ByVal Options_ As TTAMdataCls_00.cls_Options, ByVal ZoneFrom As Zones, ByVal aTemp As TTAMAnalysis)
+    Public Sub New(ByVal Options_ As TTAMdataCls_00.cls_Options, ByVal ZoneFrom As Zones, ByVal TTAMdata As TTAMAnalysis)
         Options = Options_
         ' The draw comes from the shared analysis generator, so creating exits in a different
         ' order changes every later random value.
-        Rnd = CSng(aTemp.TTAM_rnd.NextDouble)
+        Rnd = CSng(TTAMdata.TTAM_rnd.NextDouble)
         ExitFrom = ZoneFrom
         ' One Interval per smoke time step, indexed by t, with indices 0 to AnalysisTime /
         ' TimeStepSmk. Example: AnalysisTime 600 and TimeStepSmk 0.5 give indices 0 to 1200.
@@ -427,8 +427,8 @@ Imports System.Math
         ' the flow fields keep their defaults for those steps.
         If Time <= OnOff.Start Then Exit Sub
 
-        Dim SmallTStep As Integer
-        Dim BigTStep As Single
+        Dim CycleCount As Integer
+        Dim TimeInCycle As Single
 
         ' After OnOff.Start the exit cycles: open for On_, then shut for Off, repeating. Example:
         ' Start 10, On_ 30, Off 20. At time 75 it is 65 after start, 15 into the 50-long cycle, so
@@ -436,9 +436,9 @@ Imports System.Math
         ' stays open.
         If OnOff.[On_] + OnOff.Off > 0 Then
             Time -= OnOff.Start
-            SmallTStep = Int(Time / (OnOff.[On_] + OnOff.Off))
-            BigTStep = Time - SmallTStep * (OnOff.[On_] + OnOff.Off)
-            If BigTStep > OnOff.[On_] Then
+            CycleCount = Int(Time / (OnOff.[On_] + OnOff.Off))
+            TimeInCycle = Time - CycleCount * (OnOff.[On_] + OnOff.Off)
+            If TimeInCycle > OnOff.[On_] Then
                 Me.t(t).Off_t = True
                 Exit Sub
             Else
@@ -629,14 +629,14 @@ Imports System.Math
         ' Lift shaft and ramp sources ignore cell densities: density is the queue size divided by
         ' the source's net area.
         If ExitFrom.Type = Zones.ZoneType.LiftShaft Or ExitFrom.Type = Zones.ZoneType.Ramp Then
-            MaxDensity = CSng(NearPeopleToward.Count / ExitFrom.Area_Nett)
+            MaxDensity = NearPeopleToward.Count / ExitFrom.Area_Nett
         End If
 
         ' A crowded stair, lift or ramp beyond the exit raises the density used for this exit's
         ' flow rate.
         If ExitTo.Type = Zones.ZoneType.Stair Or ExitTo.Type = Zones.ZoneType.Lift Or ExitTo.Type = Zones.ZoneType.Ramp Then
-            If CSng(ExitTo.Population.Count / ExitTo.Area_Nett) > MaxDensity Then
-                MaxDensity = CSng(ExitTo.Population.Count / ExitTo.Area_Nett)
+            If ExitTo.Population.Count / ExitTo.Area_Nett > MaxDensity Then
+                MaxDensity = ExitTo.Population.Count / ExitTo.Area_Nett
             End If
         End If
 
@@ -890,10 +890,10 @@ Imports System.Math
                     Coord2.X = Perimeter(NextP).X
                     Coord1.Y = Perimeter(j).Y
                     Coord2.Y = Perimeter(NextP).Y
-                    CrossPoint = CSng(Coord1.X + (ExitLocation.Y - Coord1.Y) / (Coord2.Y - Coord1.Y) * (Coord2.X - Coord1.X))
+                    CrossPoint = Coord1.X + (ExitLocation.Y - Coord1.Y) / (Coord2.Y - Coord1.Y) * (Coord2.X - Coord1.X)
                     ' A horizontal edge lying on the search line gives 0/0, so its end vertex is
                     ' used instead.
-                    If Single.IsNaN(CrossPoint) Then CrossPoint = CSng(Coord2.X)
+                    If Single.IsNaN(CrossPoint) Then CrossPoint = Coord2.X
                     ' A crossing exactly at an edge's start vertex is also the previous edge's
                     ' end, so it is skipped here to avoid a duplicate.
                     If CrossPoint = Perimeter(j).X And ExitLocation.Y = Perimeter(j).Y Then Continue For
@@ -904,8 +904,8 @@ Imports System.Math
             Next
             Pairs.Sort(AddressOf SortNearest)
             If Pairs.Count > 0 Then
-                Position.x = CSng(Pairs(0).A.X)
-                Position.y = CSng(Pairs(0).A.Y)
+                Position.x = Pairs(0).A.X
+                Position.y = Pairs(0).A.Y
                 ' Orintation points from B to A and is turned by π when A lies below B in y. For a
                 ' straight wall the exit therefore always extends towards +y.
                 Orintation = Math.Atan2(Position.x - Pairs(0).B.X, Position.y - Pairs(0).B.Y)
@@ -923,16 +923,16 @@ Imports System.Math
                     Coord2.X = Perimeter(NextP).X
                     Coord1.Y = Perimeter(j).Y
                     Coord2.Y = Perimeter(NextP).Y
-                    CrossPoint = CSng(Coord1.Y + (ExitLocation.X - Coord1.X) / (Coord2.X - Coord1.X) * (Coord2.Y - Coord1.Y))
-                    If Single.IsNaN(CrossPoint) Then CrossPoint = CSng(Coord2.Y)
+                    CrossPoint = Coord1.Y + (ExitLocation.X - Coord1.X) / (Coord2.X - Coord1.X) * (Coord2.Y - Coord1.Y)
+                    If Single.IsNaN(CrossPoint) Then CrossPoint = Coord2.Y
                     If CrossPoint = Perimeter(j).Y And ExitLocation.X = Perimeter(j).X Then Continue For
                     Pairs.Add(New PointPairs(New Areas.Coordinate(ExitLocation.X, CrossPoint), Perimeter(NextP), New Areas.Coordinate(0, 0)))
                 End If
             Next
             Pairs.Sort(AddressOf SortNearest)
             If Pairs.Count > 0 Then
-                Position.x = CSng(Pairs(0).A.X)
-                Position.y = CSng(Pairs(0).A.Y)
+                Position.x = Pairs(0).A.X
+                Position.y = Pairs(0).A.Y
                 Orintation = Math.Atan2(Position.x - Pairs(0).B.X, Position.y - Pairs(0).B.Y)
                 ' The same flip for east–west walls makes the exit always extend towards +x.
                 If Pairs(0).A.X < Pairs(0).B.X Then Orintation -= PI
@@ -941,15 +941,15 @@ Imports System.Math
         End If
 
         If E_T.Type = Zones.ZoneType.Ramp Then
-            HorzAngle = CSng(2 * PI * (E_T.SpinHorz / 360))
-            VertAngle = CSng(2 * PI * (E_T.SpinVert / 360))
+            HorzAngle = CSng(PI2 * (E_T.SpinHorz / 360))
+            VertAngle = CSng(PI2 * (E_T.SpinVert / 360))
             ' For a spiral ramp entry, loop radius = horizontal run / (2π·Loops). Example: Length
             ' 40, SpinVert 0, Loops 2 gives run 40 and radius ≈ 3.18. The loop centre lies
             ' LoopRadius below Position in y, and the exit is centred on the ramp at radius + ramp
             ' width/2 − exit width/2.
             If Abs(E_T.Loops) > 0 Then
                 LoopAngle = HorzAngle
-                RiseAngle = CSng(2 * PI * (E_T.SpinVert / 360))
+                RiseAngle = CSng(PI2 * (E_T.SpinVert / 360))
                 RampLength = E_T.Length
                 RunLength = CSng(RampLength * Cos(RiseAngle))
                 LoopRadius = CSng(RunLength / E_T.Loops / PI / 2)
@@ -989,13 +989,13 @@ Imports System.Math
         End If
 
         If E_F.Type = Zones.ZoneType.Ramp Then
-            HorzAngle = CSng(2 * PI * (E_F.SpinHorz / 360))
-            VertAngle = CSng(2 * PI * (E_F.SpinVert / 360))
+            HorzAngle = CSng(PI2 * (E_F.SpinHorz / 360))
+            VertAngle = CSng(PI2 * (E_F.SpinVert / 360))
             If Abs(E_F.Loops) > 0 Then
                 ' The far end of a spiral ramp is reached after Loops full turns from the start
                 ' angle and is raised by sin(SpinVert)·Length.
-                LoopAngle = CSng(2 * PI * E_F.Loops + HorzAngle)
-                RiseAngle = CSng(2 * PI * (E_F.SpinVert / 360))
+                LoopAngle = CSng(PI2 * E_F.Loops + HorzAngle)
+                RiseAngle = CSng(PI2 * (E_F.SpinVert / 360))
                 RampLength = E_F.Length
                 RunLength = CSng(RampLength * Cos(RiseAngle))
                 LoopRadius = CSng(RunLength / E_F.Loops / PI / 2)
@@ -1020,9 +1020,9 @@ Imports System.Math
                     Case Is <= CSng(3 * PI / 2)
                         Position.x = CSng(E_F.Position.X + Sin(HorzAngle - 3 * PI / 2) * E_F.Length)
                         Position.y = CSng(E_F.Position.Y - Cos(HorzAngle - 3 * PI / 2) * E_F.Length)
-                    Case Is <= CSng(2 * PI)
-                        Position.x = CSng(E_F.Position.X + Cos(HorzAngle - 2 * PI) * E_F.Length)
-                        Position.y = CSng(E_F.Position.Y + Sin(HorzAngle - 2 * PI) * E_F.Length)
+                    Case Is <= CSng(PI2)
+                        Position.x = CSng(E_F.Position.X + Cos(HorzAngle - PI2) * E_F.Length)
+                        Position.y = CSng(E_F.Position.Y + Sin(HorzAngle - PI2) * E_F.Length)
                 End Select
 
                 Select Case Abs(E_F.SpinHorz)
@@ -1105,13 +1105,13 @@ Imports System.Math
     ''' 1], ends included.
     ''' </summary>
     Public Function LineIntersection(ByVal start1 As Areas.VerticeData, ByVal end1 As Areas.VerticeData, ByVal start2 As Areas.VerticeData, ByVal end2 As Areas.VerticeData) As Areas.VerticeData
-        Dim D As Single = CSng((end1.X - start1.X) * (end2.Y - start2.Y) - (end1.Y - start1.Y) * (end2.X - start2.X))
+        Dim D As Single = (end1.X - start1.X) * (end2.Y - start2.Y) - (end1.Y - start1.Y) * (end2.X - start2.X)
         If D = 0 Then Return Nothing
 
-        Dim NA As Single = CSng((start1.Y - start2.Y) * (end2.X - start2.X) - (start1.X - start2.X) * (end2.Y - start2.Y))
+        Dim NA As Single = (start1.Y - start2.Y) * (end2.X - start2.X) - (start1.X - start2.X) * (end2.Y - start2.Y)
         Dim NB As Single
         Dim MuA As Single = NA / D
-        NB = CSng((start1.Y - start2.Y) * (end1.X - start1.X) - (start1.X - start2.X) * (end1.Y - start1.Y))
+        NB = (start1.Y - start2.Y) * (end1.X - start1.X) - (start1.X - start2.X) * (end1.Y - start1.Y)
         Dim Crossing As Areas.VerticeData
         Dim MuB As Single = NB / D
 
@@ -1186,11 +1186,11 @@ Imports System.Math
     ''' neighbours.
     ''' </summary>
     Public Sub CalcWeightedAngle(ByVal t As Integer, ByVal TTAMdata As TTAMAnalysis)
-        Dim DeltaA, tca, theta, Area2, Area1 As Single
-        Dim Cell(1) As Single
+        Dim DeltaA, TargetAngleDeg, theta, DensityLimit, ThetaShare As Single
+        Dim DirSum(1) As Single
 
         For Each aCell In Waypoint.AllCellsInMainLoop
-            Dim AddAngle As Single
+            Dim NeighbourWeight As Single
             ' Every 25th step the weighted base direction is refreshed; SetDirectionWeighted
             ' returns at once for cells with direct sight.
             If Int(t / 25) = t / 25 Then SetDirectionWeighted(aCell, TTAMdata)
@@ -1198,66 +1198,66 @@ Imports System.Math
 
             If aCell.myZoneCell.People.Count > 1 And aCell.TD > 5 Then
                 If aCell.myZoneCell.People.Count >= 2 Then
-                    Cell(0) = 0
-                    Cell(1) = 0
+                    DirSum(0) = 0
+                    DirSum(1) = 0
                     For Each bPerson In aCell.myZoneCell.People
 
                         ' People bound for another exit add this cell's own direction, so they
                         ' dilute the average rather than bend it.
                         If bPerson.Egress.ExitTowards Is Me Then
-                            Cell(0) += Sin(bPerson.Egress.Direction_deg * (PI / 180))
-                            Cell(1) += Cos(bPerson.Egress.Direction_deg * (PI / 180))
+                            DirSum(0) += Sin(bPerson.Egress.Direction_deg * (PI / 180))
+                            DirSum(1) += Cos(bPerson.Egress.Direction_deg * (PI / 180))
                         Else
-                            Cell(0) += Sin(theta)
-                            Cell(1) += Cos(theta)
+                            DirSum(0) += Sin(theta)
+                            DirSum(1) += Cos(theta)
                         End If
                     Next
-                    theta = Math.Atan2(Cell(0), Cell(1))
+                    theta = Math.Atan2(DirSum(0), DirSum(1))
                 End If
 
-                Cell(0) = Sin(theta)
-                Cell(1) = Cos(theta)
+                DirSum(0) = Sin(theta)
+                DirSum(1) = Cos(theta)
 
-                Dim ExitTowardsAngles As cls_NearBusyAreaParameters = New cls_NearBusyAreaParameters(Cell(0), Cell(1), 1)
+                Dim ExitTowardsAngles As cls_NearBusyAreaParameters = New cls_NearBusyAreaParameters(DirSum(0), DirSum(1), 1)
 
-                Dim NearCars As New List(Of cls_NearBusyAreaParameters)
+                Dim NearObstacles As New List(Of cls_NearBusyAreaParameters)
 
                 ' Obstacles are nearby ExitTowardsCells holding people who move against the cell's
                 ' direction. Each is treated as √2 wide, one cell diagonal.
                 For Each bCell In aCell.ExitTowardsCells
                     If bCell Is aCell = False AndAlso bCell.myZoneCell.People.Count > 0 AndAlso SameDirection(aCell, bCell) = False Then
-                        Dim Area As Single = 1.4142135F
-                        Dim np As New cls_NearBusyAreaParameters(bCell.X - aCell.X, bCell.Y - aCell.Y, Area)
+                        Dim ObstacleWidth As Single = 1.4142135F
+                        Dim np As New cls_NearBusyAreaParameters(bCell.X - aCell.X, bCell.Y - aCell.Y, ObstacleWidth)
                         np.dA = ExitTowardsAngles.A0 - np.A0
-                        NearCars.Add(np)
+                        NearObstacles.Add(np)
                     End If
                 Next
 
-                tca = ExitTowardsAngles.A0
-                NearCars.Sort(AddressOf SortNearPoints)
+                TargetAngleDeg = ExitTowardsAngles.A0
+                NearObstacles.Sort(AddressOf SortNearPoints)
 
                 Dim OutSideRange As New cls_NearBusyAreaParameters(0, 0, 1)
-                Dim CarsToConsider As Boolean = False
+                Dim ObstacleFound As Boolean = False
 
                 ' The first obstacle overlapping the heading, in order of bearing gap, seeds a
                 ' blocked window.
-                For Each aCar As cls_NearBusyAreaParameters In NearCars
-                    If aCar.A0 > ExitTowardsAngles.A0 - aCar.A_Cell / 2 And aCar.A0 < ExitTowardsAngles.A0 + aCar.A_Cell / 2 Then
-                        CarsToConsider = True
+                For Each anObstacle As cls_NearBusyAreaParameters In NearObstacles
+                    If anObstacle.A0 > ExitTowardsAngles.A0 - anObstacle.A_Cell / 2 And anObstacle.A0 < ExitTowardsAngles.A0 + anObstacle.A_Cell / 2 Then
+                        ObstacleFound = True
                         OutSideRange = New cls_NearBusyAreaParameters(0, 0, 1)
-                        OutSideRange.Amin = aCar.A0 - aCar.A_Cell / 2
-                        OutSideRange.Amax = aCar.A0 + aCar.A_Cell / 2
+                        OutSideRange.Amin = anObstacle.A0 - anObstacle.A_Cell / 2
+                        OutSideRange.Amax = anObstacle.A0 + anObstacle.A_Cell / 2
                         Exit For
                     End If
                 Next
 
-                If CarsToConsider = True Then
+                If ObstacleFound = True Then
 
                     ' One pass widens the window with any obstacle that overlaps either edge.
                     ' Obstacles that would only touch after a later widening are not merged.
-                    For Each aCar As cls_NearBusyAreaParameters In NearCars
-                        If aCar.A0 + aCar.A_Cell / 2 > OutSideRange.Amax AndAlso aCar.A0 - aCar.A_Cell / 2 < OutSideRange.Amax Then OutSideRange.Amax = aCar.A0 + aCar.A_Cell / 2
-                        If aCar.A0 - aCar.A_Cell / 2 < OutSideRange.Amin AndAlso aCar.A0 + aCar.A_Cell / 2 > OutSideRange.Amin Then OutSideRange.Amin = aCar.A0 - aCar.A_Cell / 2
+                    For Each anObstacle As cls_NearBusyAreaParameters In NearObstacles
+                        If anObstacle.A0 + anObstacle.A_Cell / 2 > OutSideRange.Amax AndAlso anObstacle.A0 - anObstacle.A_Cell / 2 < OutSideRange.Amax Then OutSideRange.Amax = anObstacle.A0 + anObstacle.A_Cell / 2
+                        If anObstacle.A0 - anObstacle.A_Cell / 2 < OutSideRange.Amin AndAlso anObstacle.A0 + anObstacle.A_Cell / 2 > OutSideRange.Amin Then OutSideRange.Amin = anObstacle.A0 - anObstacle.A_Cell / 2
                     Next
 
                     ' The heading moves half the window's width further to the side of the window
@@ -1265,14 +1265,14 @@ Imports System.Math
                     ' stored Direction is used instead.
                     OutSideRange.A0 = OutSideRange.Amin + (OutSideRange.Amax - OutSideRange.Amin) / 2
                     If ExitTowardsAngles.A0 - OutSideRange.A0 < 0 Then
-                        tca = ExitTowardsAngles.A0 - (OutSideRange.Amax - OutSideRange.Amin) / 2
+                        TargetAngleDeg = ExitTowardsAngles.A0 - (OutSideRange.Amax - OutSideRange.Amin) / 2
                     Else
-                        tca = ExitTowardsAngles.A0 + (OutSideRange.Amax - OutSideRange.Amin) / 2
+                        TargetAngleDeg = ExitTowardsAngles.A0 + (OutSideRange.Amax - OutSideRange.Amin) / 2
                     End If
                     If OutSideRange.Amax - OutSideRange.Amin > 90 Then
                         theta = aCell.Direction
                     Else
-                        theta = CSng(tca * (Math.PI / 180))
+                        theta = CSng(TargetAngleDeg * (Math.PI / 180))
                     End If
 
                 Else
@@ -1282,35 +1282,35 @@ Imports System.Math
                 ' The intended heading counts twice as much as any one neighbour. Each neighbour
                 ' pulls by (own density + 1) / (its density + 1): with own density 2, an empty
                 ' neighbour weighs 3 and one at density 5 weighs 0.5.
-                Cell(0) = CSng(Math.Sin(theta) * 2)
-                Cell(1) = CSng(Math.Cos(theta) * 2)
+                DirSum(0) = CSng(Math.Sin(theta) * 2)
+                DirSum(1) = CSng(Math.Cos(theta) * 2)
 
                 For Each bCell In aCell.NeighbouringCells
                     DeltaA = CSng(aCell.chkAngle(bCell) * (PI / 180))
-                    AddAngle = (aCell.myZoneCell.Density + 1) / (bCell.myZoneCell.Density + 1)
+                    NeighbourWeight = (aCell.myZoneCell.Density + 1) / (bCell.myZoneCell.Density + 1)
 
-                    Cell(0) += Math.Sin(DeltaA) * AddAngle
-                    Cell(1) += Math.Cos(DeltaA) * AddAngle
+                    DirSum(0) += Math.Sin(DeltaA) * NeighbourWeight
+                    DirSum(1) += Math.Cos(DeltaA) * NeighbourWeight
                 Next
 
-                ' Area1 is a quarter of the fill ratio, 0.25 at MaxDensity, and shifts that share
+                ' ThetaShare is a quarter of the fill ratio, 0.25 at MaxDensity, and shifts that share
                 ' of weight back to theta.
-                Area1 = aCell.myZoneCell.Density / Options.Egress.MaxDensity * 1 / 4
-                Cell(0) = Cell(0) * (1 - Area1)
-                Cell(1) = Cell(1) * (1 - Area1)
-                Cell(0) += Sin(theta) * Area1
-                Cell(1) += Cos(theta) * Area1
+                ThetaShare = aCell.myZoneCell.Density / Options.Egress.MaxDensity * 1 / 4
+                DirSum(0) = DirSum(0) * (1 - ThetaShare)
+                DirSum(1) = DirSum(1) * (1 - ThetaShare)
+                DirSum(0) += Sin(theta) * ThetaShare
+                DirSum(1) += Cos(theta) * ThetaShare
 
-                theta = CSng(Math.Atan2(Cell(0), Cell(1)))
+                theta = CSng(Math.Atan2(DirSum(0), DirSum(1)))
 
                 ' Above half MaxDensity the heading snaps towards a neighbour below a quarter of
-                ' MaxDensity. Area2 is reset for each neighbour, so the last qualifying neighbour
+                ' MaxDensity. DensityLimit is reset for each neighbour, so the last qualifying neighbour
                 ' in list order wins.
                 If aCell.myZoneCell.Density > Options.Egress.MaxDensity * 0.5 Then
                     For Each bCell In aCell.NeighbouringCells
-                        Area2 = CSng(Options.Egress.MaxDensity * 0.25)
-                        If bCell.myZoneCell.Density < Area2 Then
-                            Area2 = bCell.myZoneCell.Density
+                        DensityLimit = CSng(Options.Egress.MaxDensity * 0.25)
+                        If bCell.myZoneCell.Density < DensityLimit Then
+                            DensityLimit = bCell.myZoneCell.Density
                             DeltaA = CSng(aCell.chkAngle(bCell) * (PI / 180))
                             theta = DeltaA
                         End If
@@ -1328,57 +1328,57 @@ Imports System.Math
             ' swings from step to step.
             aCell.DirectionChosenLst.Add(theta)
             If aCell.DirectionChosenLst.Count > 3 Then aCell.DirectionChosenLst.RemoveAt(0)
-            Cell(0) = 0
-            Cell(1) = 0
+            DirSum(0) = 0
+            DirSum(1) = 0
             For Each Angle As Single In aCell.DirectionChosenLst
-                Cell(0) += Math.Sin(Angle)
-                Cell(1) += Math.Cos(Angle)
+                DirSum(0) += Math.Sin(Angle)
+                DirSum(1) += Math.Cos(Angle)
             Next
-            theta = CSng(Math.Atan2(Cell(0), Cell(1)))
+            theta = CSng(Math.Atan2(DirSum(0), DirSum(1)))
             aCell.DirectionChosen = theta
 
         Next
     End Sub
 
     ''' <summary>
-    ''' Aims the cell at the middle of the first open arc. Probes at radius AngleToExit (3 to 6)
-    ''' through two full turns, in steps of 0.8 / AngleToExit rad (about 15° for 3, 7.6° for 6). The
+    ''' Aims the cell at the middle of the first open arc. Probes at radius ProbeRadius (3 to 6)
+    ''' through two full turns, in steps of 0.8 / ProbeRadius rad (about 15° for 3, 7.6° for 6). The
     ''' arc starts at an accepted probe that is the first or follows a rejected one, and ends at the
     ''' next rejection. Two turns let an arc that crosses 0 close.
     ''' </summary>
     Private Sub SetDirectionWeighted(ByVal aCell As ExitCell, ByVal TTAMdata As TTAMAnalysis)
-        Dim FirstCell2 As ExitCell
-        Dim LastCell2 As ExitCell = Nothing
+        Dim ProbeCell As ExitCell
+        Dim PrevProbeCell As ExitCell = Nothing
 
         If aCell.DirectionSet Then Exit Sub
         Dim DirectionCentreCalculated As Boolean
-        Dim AngleToExit, FirstCellX, LastCellX, FirstCellY, LastCellY, TD As Single
+        Dim ProbeRadius, FirstCellX, LastCellX, FirstCellY, LastCellY, TD As Single
         Dim CellCount As Integer
         Dim X, Y As Single
 
         Try
-            AngleToExit = CSng(3 + TTAMdata.TTAM_rnd.NextDouble * 3)
+            ProbeRadius = CSng(3 + TTAMdata.TTAM_rnd.NextDouble * 3)
             DirectionCentreCalculated = False
             FirstCellX = Single.MaxValue
             FirstCellY = Single.MaxValue
             LastCellX = Single.MinValue
             LastCellY = Single.MinValue
 
-            For i As Single = 0 To Math.PI * 4 Step Math.PI * 2 / (AngleToExit * 2 * Math.PI) * 0.8
+            For i As Single = 0 To Math.PI * 4 Step PI2 / (ProbeRadius * 2 * Math.PI) * 0.8
 
-                FirstCell2 = CellTowardsExit(aCell, i, AngleToExit)
+                ProbeCell = CellTowardsExit(aCell, i, ProbeRadius)
 
-                If FirstCell2 Is Nothing = False And LastCell2 Is Nothing And DirectionCentreCalculated = False Then
-                    FirstCellX = FirstCell2.X
-                    FirstCellY = FirstCell2.Y
+                If ProbeCell Is Nothing = False And PrevProbeCell Is Nothing And DirectionCentreCalculated = False Then
+                    FirstCellX = ProbeCell.X
+                    FirstCellY = ProbeCell.Y
                     DirectionCentreCalculated = True
 
-                ElseIf FirstCell2 Is Nothing And DirectionCentreCalculated = True Then
-                    LastCellX = LastCell2.X
-                    LastCellY = LastCell2.Y
+                ElseIf ProbeCell Is Nothing And DirectionCentreCalculated = True Then
+                    LastCellX = PrevProbeCell.X
+                    LastCellY = PrevProbeCell.Y
                     Exit For
                 End If
-                LastCell2 = FirstCell2
+                PrevProbeCell = ProbeCell
 
             Next
 
@@ -1388,8 +1388,8 @@ Imports System.Math
                 aCell.Direction = CSng(aCell.chkAngle(aCell.Parent) * (PI / 180))
 
             Else
-                Dim DX As New Areas.VerticeData(FirstCellX + (LastCellX - FirstCellX) / 2, FirstCellY + (LastCellY - FirstCellY) / 2)
-                aCell.Direction = CSng(Math.Atan2(DX.X - aCell.X, DX.Y - aCell.Y))
+                Dim ArcMid As New Areas.VerticeData(FirstCellX + (LastCellX - FirstCellX) / 2, FirstCellY + (LastCellY - FirstCellY) / 2)
+                aCell.Direction = CSng(Math.Atan2(ArcMid.X - aCell.X, ArcMid.Y - aCell.Y))
             End If
         Catch ex As Exception
             If aCell.Parent Is Nothing = False Then
@@ -1468,7 +1468,7 @@ Imports System.Math
             Next
         Next
 
-        Dim x, y, a As Single
+        Dim x, y, EdgeAngle As Single
         Dim aCoord, bCoord As Areas.Coordinate
         ' Exit centre in zone-local coordinates.
         x = Position.x - aZone.Position.X
@@ -1488,15 +1488,14 @@ Imports System.Math
             ' after that edge's start, so PerimeterPoints runs through the exit. If no edge
             ' matches, the loop ends with NextP 0 and the point is appended.
             If y >= Min(aCoord.Y, bCoord.Y) And y <= Max(aCoord.Y, bCoord.Y) And x >= Min(aCoord.X, bCoord.X) And x <= Max(aCoord.X, bCoord.X) Then
-                a = CSng(Math.Atan2(bCoord.X - aCoord.X, bCoord.Y - aCoord.Y))
+                EdgeAngle = CSng(Math.Atan2(bCoord.X - aCoord.X, bCoord.Y - aCoord.Y))
                 Exit For
             End If
         Next
 
-        Dim ExitLoc As Areas.Coordinate = New Areas.Coordinate(x, y)
         Dim ExitLocations As New List(Of Areas.Coordinate)
 
-        ExitLocations.Add(ExitLoc)
+        ExitLocations.Add(New Areas.Coordinate(x, y))
         ' NextP 0 means the closing edge. Inserting at the end keeps the point between the last
         ' and first vertices rather than before the first.
         If NextP = 0 Then NextP = Waypoint.PerimeterPoints.Count
@@ -1511,7 +1510,7 @@ Imports System.Math
     ''' </summary>
     Sub CheckBlockages_1b(ByVal aZone As Zones)
         Dim CellsToBlock As New List(Of ExitCell)
-        Dim a, b As Single
+        Dim WallAngle, WallLength As Single
         Dim NextK As Integer
         Dim LineOffsetX, LineOffsetY As Single
         Dim i As Integer
@@ -1530,8 +1529,8 @@ Imports System.Math
                         Y0 = Int(aList(k).Y + 0)
                         X1 = Int(aList(NextK).X + 0)
                         Y1 = Int(aList(NextK).Y + 0)
-                        b = Distance(X0, X1, Y0, Y1)
-                        a = CSng(Math.Atan2(X1 - X0, Y1 - Y0))
+                        WallLength = Distance(X0, X1, Y0, Y1)
+                        WallAngle = CSng(Math.Atan2(X1 - X0, Y1 - Y0))
                         ' Four copies shifted by ±0.25 in x and y thicken the line, so a diagonal
                         ' wall blocks the cells on both sides it touches. CInt rounds, so 2.35
                         ' maps to cell 2 and 2.85 to cell 3.
@@ -1551,9 +1550,9 @@ Imports System.Math
                                     LineOffsetY = -0.25
                             End Select
 
-                            For l As Single = 0 To b Step 0.1
-                                i = CInt(X0 + Math.Sin(a) * l + LineOffsetX)
-                                j = CInt(Y0 + Math.Cos(a) * l + LineOffsetY)
+                            For l As Single = 0 To WallLength Step 0.1
+                                i = CInt(X0 + Math.Sin(WallAngle) * l + LineOffsetX)
+                                j = CInt(Y0 + Math.Cos(WallAngle) * l + LineOffsetY)
                                 If i >= 0 And j >= 0 And i <= UBound(Waypoint.Cells, 1) And j <= UBound(Waypoint.Cells, 2) Then
                                     If Waypoint.Cells(i, j) Is Nothing = False Then
                                         Waypoint.Cells(i, j).Blocked = True
@@ -1748,57 +1747,57 @@ Imports System.Math
     End Sub
 
     ''' <summary>
-    ''' For cells without direct sight, sweeps once round at radius AngleToExit in steps of 0.8π /
-    ''' AngleToExit rad (36° when AngleToExit is 4). The cell aims at the midpoint of the first open
+    ''' For cells without direct sight, sweeps once round at radius ProbeRadius in steps of 0.8π /
+    ''' ProbeRadius rad (36° when ProbeRadius is 4). The cell aims at the midpoint of the first open
     ''' arc, or else at Parent.
     ''' </summary>
     Private Sub SetInitialDirections_5(ByVal TTAMdata As TTAMAnalysis)
-        Dim LeftCell As ExitCell = Nothing
-        Dim ANearestCell, NRadius As Single
-        Dim LeftCell2 As ExitCell
+        Dim PrevProbeCell As ExitCell = Nothing
+        Dim FirstCellY, LastCellX As Single
+        Dim ProbeCell As ExitCell
         Dim DirectionSet As Boolean
         Dim AngleNumber As Integer
-        Dim X, Y, a As Single
-        Dim FirstAngleCell, LastAngleCell As Single
+        Dim X, Y, ProbeAngle As Single
+        Dim FirstCellX, LastCellY As Single
 
-        Dim AngleToExit As Single
+        Dim ProbeRadius As Single
         Dim NextCell As ExitCell
         For Each NextCell In Waypoint.AllCells
             If NextCell.DirectionSet = False Then
                 Try
-                    LeftCell = Nothing
-                    AngleToExit = CSng(3 + TTAMdata.TTAM_rnd.NextDouble * 3)
-                    AngleNumber = CInt(Math.PI * 2 / AngleToExit)
+                    PrevProbeCell = Nothing
+                    ProbeRadius = CSng(3 + TTAMdata.TTAM_rnd.NextDouble * 3)
+                    AngleNumber = CInt(PI2 / ProbeRadius)
                     DirectionSet = False
-                    FirstAngleCell = Single.MaxValue
-                    ANearestCell = Single.MaxValue
-                    NRadius = Single.MinValue
-                    LastAngleCell = Single.MinValue
-                    For a = 0 To Math.PI * 2 Step (Math.PI * 2 / (AngleToExit * 2)) * 0.8
+                    FirstCellX = Single.MaxValue
+                    FirstCellY = Single.MaxValue
+                    LastCellX = Single.MinValue
+                    LastCellY = Single.MinValue
+                    For ProbeAngle = 0 To PI2 Step (PI2 / (ProbeRadius * 2)) * 0.8
 
-                        LeftCell2 = CellTowardsExit(NextCell, a, AngleToExit)
+                        ProbeCell = CellTowardsExit(NextCell, ProbeAngle, ProbeRadius)
 
-                        ' FirstAngleCell and ANearestCell receive the first open cell's X and Y;
-                        ' NRadius and LastAngleCell receive the last one's.
-                        If LeftCell2 Is Nothing = False And LeftCell Is Nothing And DirectionSet = False Then
-                            FirstAngleCell = LeftCell2.X
-                            ANearestCell = LeftCell2.Y
+                        ' FirstCellX and FirstCellY receive the first open cell's X and Y;
+                        ' LastCellX and LastCellY receive the last one's.
+                        If ProbeCell Is Nothing = False And PrevProbeCell Is Nothing And DirectionSet = False Then
+                            FirstCellX = ProbeCell.X
+                            FirstCellY = ProbeCell.Y
                             DirectionSet = True
 
-                        ElseIf LeftCell2 Is Nothing And DirectionSet = True Then
-                            NRadius = LeftCell.X
-                            LastAngleCell = LeftCell.Y
+                        ElseIf ProbeCell Is Nothing And DirectionSet = True Then
+                            LastCellX = PrevProbeCell.X
+                            LastCellY = PrevProbeCell.Y
                             Exit For
                         End If
-                        LeftCell = LeftCell2
+                        PrevProbeCell = ProbeCell
                     Next
 
-                    If FirstAngleCell = Single.MaxValue Or ANearestCell = Single.MaxValue Or NRadius = Single.MinValue Or LastAngleCell = Single.MinValue Then
+                    If FirstCellX = Single.MaxValue Or FirstCellY = Single.MaxValue Or LastCellX = Single.MinValue Or LastCellY = Single.MinValue Then
                         NextCell.Direction = CSng(NextCell.chkAngle(NextCell.Parent) * PI / 180)
 
                     Else
-                        Dim DX As New Areas.VerticeData(FirstAngleCell + (NRadius - FirstAngleCell) / 2, ANearestCell + (LastAngleCell - ANearestCell) / 2)
-                        NextCell.Direction = CSng(Math.Atan2(DX.X - NextCell.X, DX.Y - NextCell.Y))
+                        Dim ArcMid As New Areas.VerticeData(FirstCellX + (LastCellX - FirstCellX) / 2, FirstCellY + (LastCellY - FirstCellY) / 2)
+                        NextCell.Direction = CSng(Math.Atan2(ArcMid.X - NextCell.X, ArcMid.Y - NextCell.Y))
                     End If
 
                 Catch ex As Exception
@@ -1824,7 +1823,6 @@ Imports System.Math
                     Y = 0
                 End If
 
-                Dim AverageDirection As Single
                 Dim TD As Single = aCell.TD
                 Dim CellCount As Integer = 1
 
@@ -1837,8 +1835,7 @@ Imports System.Math
                     End If
 
                 Next
-                AverageDirection = CSng(Math.Atan2(X, Y))
-                aCell.AverageDirection = AverageDirection
+                aCell.AverageDirection = CSng(Math.Atan2(X, Y))
             End If
         Next
 
@@ -1882,8 +1879,7 @@ Imports System.Math
         If NextCell.TD > aCell.TD Then Return Nothing
 
         If NextCell.TD > 5 Then
-            Dim Same As Boolean = SameDirection(aCell, NextCell)
-            If Not Same Then Return Nothing
+            If Not SameDirection(aCell, NextCell) Then Return Nothing
             If NextCell.myZoneCell.Density > aCell.myZoneCell.Density Then Return Nothing
             If NextCell.myZoneCell.Density > Options.Egress.MaxDensity * 0.75 Then Return Nothing
         End If
@@ -1898,21 +1894,21 @@ Imports System.Math
     ''' with 7. Further cells get none here, so CalcWeightedAngle finds no obstacles for them.
     ''' </summary>
     Public Sub AddCellsTowardsExit_6()
-        Dim Angle As Single
+        Dim NearRadius As Single
 
         For Each aCell In Waypoint.AllCells
             With aCell
                 Select Case .TD
                     Case Is < 10
-                        Angle = 10
+                        NearRadius = 10
                     Case Is < 20
-                        Angle = 7
+                        NearRadius = 7
                     Case Else
-                        Angle = 0
+                        NearRadius = 0
                 End Select
 
-                If Angle > 0 Then
-                    .AddNearNeighbours(.ExitTowardsCells, aCell, Angle, 0)
+                If NearRadius > 0 Then
+                    .AddNearNeighbours(.ExitTowardsCells, aCell, NearRadius, 0)
                 End If
             End With
         Next
@@ -1920,8 +1916,8 @@ Imports System.Math
 
     Public Sub SetPerimeterPoints_7(ByVal aZone As Zones)
         Dim Polygon As List(Of Areas.VerticeData) = aZone.AreaPolygonWithBlockages
-        Dim aCoord, bCoord As ExitCell
-        Dim a1, d As Single
+        Dim StartCell, EndCell As ExitCell
+        Dim EdgeAngle, EdgeLength As Single
         Dim i, NextP, x, y As Integer
         Dim j As Single
         With Waypoint
@@ -1940,9 +1936,9 @@ Imports System.Math
                 If x > UBound(aZone.Cells, 1) Then x = UBound(aZone.Cells, 1)
                 If y > UBound(aZone.Cells, 2) Then y = UBound(aZone.Cells, 2)
 
-                aCoord = .Cells(x, y)
+                StartCell = .Cells(x, y)
 
-                If aCoord Is Nothing Then aCoord = getClosetCell(x, y)
+                If StartCell Is Nothing Then StartCell = getClosetCell(x, y)
 
                 x = CInt(Polygon(NextP).X)
                 y = CInt(Polygon(NextP).Y)
@@ -1950,22 +1946,22 @@ Imports System.Math
                 If x > UBound(aZone.Cells, 1) Then x = UBound(aZone.Cells, 1)
                 If y > UBound(aZone.Cells, 2) Then y = UBound(aZone.Cells, 2)
 
-                bCoord = .Cells(x, y)
+                EndCell = .Cells(x, y)
 
-                If bCoord Is Nothing Then bCoord = getClosetCell(x, y)
+                If EndCell Is Nothing Then EndCell = getClosetCell(x, y)
 
-                If aCoord Is Nothing = False And bCoord Is Nothing = False Then
+                If StartCell Is Nothing = False And EndCell Is Nothing = False Then
 
-                    If aCoord Is bCoord = False Then
-                        d = Distance(aCoord.X, bCoord.X, aCoord.Y, bCoord.Y)
+                    If StartCell Is EndCell = False Then
+                        EdgeLength = Distance(StartCell.X, EndCell.X, StartCell.Y, EndCell.Y)
 
-                        a1 = CSng(aCoord.chkAngle(bCoord) * (PI / 180))
+                        EdgeAngle = CSng(StartCell.chkAngle(EndCell) * (PI / 180))
 
                         ' Walks the edge in half-cell steps, overshooting each end by half a step,
                         ' so corner cells are caught.
-                        For j = -0.5 To d + 0.5 Step 0.5
-                            x = CInt(Int(aCoord.X + Math.Sin(a1) * j))
-                            y = CInt(Int(aCoord.Y + Math.Cos(a1) * j))
+                        For j = -0.5 To EdgeLength + 0.5 Step 0.5
+                            x = CInt(Int(StartCell.X + Math.Sin(EdgeAngle) * j))
+                            y = CInt(Int(StartCell.Y + Math.Cos(EdgeAngle) * j))
                             If x > UBound(aZone.Cells, 1) Then x = UBound(aZone.Cells, 1)
                             If y > UBound(aZone.Cells, 2) Then y = UBound(aZone.Cells, 2)
                             If x < 0 Then x = 0
@@ -1990,7 +1986,7 @@ Imports System.Math
     ''' neighbour whose bearing passes all four is taken; if none passes, the direction stays.
     ''' </summary>
     Sub CheckAllPerimeterPoints_8(ByVal aZone As Zones)
-        Dim a As Single
+        Dim NeighbourAngle As Single
         Dim X, Y As Single
         For Each aCell In Waypoint.PerimeterCells
             If aCell.TD > 2 Then
@@ -2013,7 +2009,7 @@ Imports System.Math
                     If CellOK(aCell, aCell.Direction, X, Y) = False Then
                         aCell.NeighbouringCells.Sort(AddressOf SortByTD)
                         For Each bCell In aCell.NeighbouringCells
-                            a = CSng(aCell.chkAngle(bCell) * (PI / 180))
+                            NeighbourAngle = CSng(aCell.chkAngle(bCell) * (PI / 180))
                             Dim OK As Boolean = True
                             For j As Integer = 0 To 3
                                 Select Case j
@@ -2030,13 +2026,13 @@ Imports System.Math
                                         X = 0.9
                                         Y = 0.1
                                 End Select
-                                If CellOK(aCell, a, X, Y) = False Then
+                                If CellOK(aCell, NeighbourAngle, X, Y) = False Then
                                     OK = False
                                     Exit For
                                 End If
                             Next
                             If OK = True Then
-                                aCell.Direction = a
+                                aCell.Direction = NeighbourAngle
                                 ' GoTo leaves both the neighbour loop and the corner loop once a
                                 ' direction is found.
                                 GoTo NextPerimeterCell
@@ -2112,11 +2108,11 @@ NextPerimeterCell:
     ''' 0, 4) is 5, and passing (x0, y0, x1, y1) gives a wrong length without any error.
     ''' </summary>
     Private Shared Function Distance(ByVal X0 As Single, ByVal X1 As Single, ByVal Y0 As Single, ByVal Y1 As Single) As Single
-        Dim a As Single
-        Dim b As Single
-        a = X0 - X1
-        b = Y0 - Y1
-        Distance = CSng(Math.Pow(a ^ 2 + b ^ 2, 0.5))
+        Dim dX As Single
+        Dim dY As Single
+        dX = X0 - X1
+        dY = Y0 - Y1
+        Distance = CSng(Math.Pow(dX ^ 2 + dY ^ 2, 0.5))
     End Function
 
     ''' <summary>
@@ -2159,8 +2155,8 @@ NextPerimeterCell:
         MinusAngle = CSng(Math.Atan2(NegVect.X, NegVect.Y))
 
         ' Gaps above π are wrapped, so directions on either side of ±π compare correctly.
-        DeltaAngle1 = CSng(If(Math.Abs(PlusAngle - aNeighbour.Direction) > PI, 2 * PI - Math.Abs(PlusAngle - aNeighbour.Direction), Math.Abs(PlusAngle - aNeighbour.Direction)))
-        DeltaAngle2 = CSng(If(Math.Abs(MinusAngle - aNeighbour.Direction) > PI, 2 * PI - Math.Abs(MinusAngle - aNeighbour.Direction), Math.Abs(MinusAngle - aNeighbour.Direction)))
+        DeltaAngle1 = CSng(If(Math.Abs(PlusAngle - aNeighbour.Direction) > PI, PI2 - Math.Abs(PlusAngle - aNeighbour.Direction), Math.Abs(PlusAngle - aNeighbour.Direction)))
+        DeltaAngle2 = CSng(If(Math.Abs(MinusAngle - aNeighbour.Direction) > PI, PI2 - Math.Abs(MinusAngle - aNeighbour.Direction), Math.Abs(MinusAngle - aNeighbour.Direction)))
 
         If DeltaAngle1 + DeltaAngle2 <= 2 * SameDirectionAngle + 0.0001 Then
             Return True
@@ -2177,7 +2173,7 @@ NextPerimeterCell:
                 If NextExitcell.Parent Is Nothing Then
                     NextExitcell.Parent = aExitCell
                     AddCells.Add(NextExitcell)
-                    NextExitcell.TD = CSng(aExitCell.TD + Distance(aExitCell.X, NextExitcell.X, aExitCell.Y, NextExitcell.Y))
+                    NextExitcell.TD = aExitCell.TD + Distance(aExitCell.X, NextExitcell.X, aExitCell.Y, NextExitcell.Y)
                 End If
             Next
         End With
@@ -2229,13 +2225,13 @@ NextPerimeterCell:
     End Function
 
     Private Function SortNearest(ByVal First As PointPairs, ByVal Second As PointPairs) As Integer
-        Dim A, B As Single
-        A = CSng(((First.A.X - ExitLocation.X) ^ 2 + (First.A.Y - ExitLocation.Y) ^ 2) ^ 0.5)
-        B = CSng(((Second.A.X - ExitLocation.X) ^ 2 + (Second.A.Y - ExitLocation.Y) ^ 2) ^ 0.5)
+        Dim DistA, DistB As Single
+        DistA = CSng(((First.A.X - ExitLocation.X) ^ 2 + (First.A.Y - ExitLocation.Y) ^ 2) ^ 0.5)
+        DistB = CSng(((Second.A.X - ExitLocation.X) ^ 2 + (Second.A.Y - ExitLocation.Y) ^ 2) ^ 0.5)
 
-        If A = B Then Return 0
-        If A > B Then Return 1
-        If A < B Then Return -1
+        If DistA = DistB Then Return 0
+        If DistA > DistB Then Return 1
+        If DistA < DistB Then Return -1
     End Function
 
     ''' <summary>
@@ -2243,13 +2239,13 @@ NextPerimeterCell:
     ''' is appended to, not cleared.
     ''' </summary>
     Public Sub SetNearestCellsToExit(ByVal aZone As Zones)
-        Dim SideB_ As Single
+        Dim NearRadius As Single
         Dim ExitCoord As Areas.VerticeData
-        Dim Dis, Dis2 As Single
+        Dim FarX, FarY As Single
 
         ' Source-side radius is the larger of half the width and width^0.75. Example: width 1
         ' gives 1, width 4 gives about 2.83.
-        SideB_ = CSng(Max(Width / 2, Width ^ 0.75))
+        NearRadius = CSng(Max(Width / 2, Width ^ 0.75))
         ExitCoord = New Areas.VerticeData(Position.x + Math.Sin(Orintation) * (Width / 2), Position.y + Math.Cos(Orintation) * (Width / 2))
         Waypoint.AllCells.Sort(AddressOf SortCellsNearest)
 
@@ -2257,7 +2253,7 @@ NextPerimeterCell:
 
         For i As Integer = 0 To aZone.AllCells.Count - 1
 
-            If Distance(aZone.Position.X + aZone.AllCells(i).X, ExitCoord.X, aZone.Position.Y + aZone.AllCells(i).Y, ExitCoord.Y) <= SideB_ Then
+            If Distance(aZone.Position.X + aZone.AllCells(i).X, ExitCoord.X, aZone.Position.Y + aZone.AllCells(i).Y, ExitCoord.Y) <= NearRadius Then
                 Waypoint.NearExitCells.Add(aZone.AllCells(i))
             End If
         Next i
@@ -2276,12 +2272,12 @@ NextPerimeterCell:
                     y += OffsetDistance
                 End If
                 ' The point one full width along the wall from there.
-                Dis = CSng(x + Math.Sin(Orintation) * Width)
-                Dis2 = CSng(y + Math.Cos(Orintation) * Width)
+                FarX = CSng(x + Math.Sin(Orintation) * Width)
+                FarY = CSng(y + Math.Cos(Orintation) * Width)
 
                 ' Example: width 1.2 gives (0.8² + 1²)^0.5 × 2 ≈ 2.56, and width 6 gives (4² +
                 ' 3²)^0.5 × 2 = 10.
-                SideB_ = CSng(((Width / 1.5) ^ 2 + (Math.Min(Int(Width / 2) + 1, 3)) ^ 2) ^ 0.5 * 2)
+                NearRadius = CSng(((Width / 1.5) ^ 2 + (Math.Min(Int(Width / 2) + 1, 3)) ^ 2) ^ 0.5 * 2)
                 ExitLocation.X = x
                 ExitLocation.Y = y
 
@@ -2304,11 +2300,11 @@ NextPerimeterCell:
                     ' A cell counts as near if its distances to the nearest destination cell and
                     ' to the far point add up to less than this. That is an ellipse with those two
                     ' foci, widened by the gap from the exit to the nearest cell.
-                    SideB_ += Distance(ExitLocation.X, x, ExitLocation.Y, y)
+                    NearRadius += Distance(ExitLocation.X, x, ExitLocation.Y, y)
 
                     For i As Integer = 0 To ExitTo.AllCells.Count - 1
 
-                        If Distance(ExitTo.AllCells(i).X, x, ExitTo.AllCells(i).Y, y) + Distance(ExitTo.AllCells(i).X, Dis, ExitTo.AllCells(i).Y, Dis2) < SideB_ Then
+                        If Distance(ExitTo.AllCells(i).X, x, ExitTo.AllCells(i).Y, y) + Distance(ExitTo.AllCells(i).X, FarX, ExitTo.AllCells(i).Y, FarY) < NearRadius Then
 
                             Waypoint.NearExitCells.Add(ExitTo.AllCells(i))
 

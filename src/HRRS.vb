@@ -134,8 +134,8 @@ Imports System.IO
 
 
                 'OPen area to wall total area fraction
-                Dim Floor As Single = 2 * (aZone.Length * aZone.Width + (aZone.Width + aZone.Length) * aZone.Height)
-                Dim WallTotal As Single = Floor - m2_vent_total
+                Dim TotalSurfaceArea As Single = 2 * (aZone.Length * aZone.Width + (aZone.Width + aZone.Length) * aZone.Height)
+                Dim WallTotal As Single = TotalSurfaceArea - m2_vent_total
 
                 Dim W_L_R As Single
                 If L_LongSide = True Then
@@ -186,19 +186,19 @@ Imports System.IO
             MsgBox("Could not find fire file - " & aFilePath, MsgBoxStyle.Critical)
             Exit Sub
         End If
-        Dim dt As Single
+        Dim StepsInSegment As Single
         Dim AllT As New List(Of Single)
         Dim AllQ As New List(Of Single)
-        Dim temp() As String
+        Dim Fields() As String
         Dim FT, FV, FTn, FVn As Single
 
 
         Using FR As New StreamReader(aFilePath)
             Do Until FR.EndOfStream
-                temp = Split(FR.ReadLine, vbTab)
-                If UBound(temp) > 0 AndAlso IsNumeric(temp(0)) AndAlso IsNumeric(temp(1)) Then
-                    AllT.Add(CSng(temp(0)))
-                    AllQ.Add(CSng(temp(1)))
+                Fields = Split(FR.ReadLine, vbTab)
+                If UBound(Fields) > 0 AndAlso IsNumeric(Fields(0)) AndAlso IsNumeric(Fields(1)) Then
+                    AllT.Add(CSng(Fields(0)))
+                    AllQ.Add(CSng(Fields(1)))
                 End If
             Loop
         End Using
@@ -219,13 +219,13 @@ Imports System.IO
                 FVn = AllQ(1)
 
                 ' Number of steps between the two points. With (0 s, 0 kW), (60 s, 1000 kW) and a
-                ' 1 s step, dt = 60 and the steps get 16.7, 33.3 … 1000 kW. A segment whose dt
+                ' 1 s step, StepsInSegment = 60 and the steps get 16.7, 33.3 … 1000 kW. A segment whose StepsInSegment
                 ' rounds below 1 writes nothing.
-                dt = (FTn - FT) / Options.Analysis.TimeStepSmk
+                StepsInSegment = (FTn - FT) / Options.Analysis.TimeStepSmk
 
-                For t_ As Integer = 1 To dt
+                For t_ As Integer = 1 To StepsInSegment
                     If t > Me.Options.Analysis.AnalysisTime / Me.Options.Analysis.TimeStepSmk Then Exit For
-                    .Fire(t).Q = FV + (FVn - FV) * (t_ / dt)
+                    .Fire(t).Q = FV + (FVn - FV) * (t_ / StepsInSegment)
                     .Fire(t).Qp = .Fire(t).Q * Me.Options.Smoke.ConvPortion
                     .kJ_Burnt += .Fire(t).Q * Me.Options.Analysis.TimeStepSmk
                     .Fire(t).kJ_Burnt = .kJ_Burnt

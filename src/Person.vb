@@ -160,18 +160,18 @@ Imports BuildingQRARandom.SharpNeatLib.Maths
         ' People who have been in the zone less than 1 time unit are skipped.
         If Me.Egress.TimeInZone < 1 Then Exit Sub
         Try
-            Dim max_radius As Single = 0.6
+            Dim MinSeparation As Single = 0.6
             Dim Radius As Single = 1
             Dim TD As Single = Min(1.5, Me.Egress.TD / 20)
 
             ' Diameter of a circle holding area 1 / MaxDensity. At 4 p/m² it is 2 * sqrt(0.0796) =
             ' 0.564 m.
-            max_radius = ((1 / MaxDensity / PI) ^ 0.5) * 2
+            MinSeparation = ((1 / MaxDensity / PI) ^ 0.5) * 2
             If Options.Egress.IncreaseSizeWhenMoving Then
-                max_radius += Me.Egress.ExitPosition / 10
+                MinSeparation += Me.Egress.ExitPosition / 10
                 ' At full walking speed (ratio 1) this adds 0.5^1.5 = 0.354 m. ExitPosition adds
                 ' up to 0.1 m.
-                max_radius += ((Me.Egress.TravelSpeed / Me.Egress.WalkingSpeed / 2) ^ (3 / 2))
+                MinSeparation += ((Me.Egress.TravelSpeed / Me.Egress.WalkingSpeed / 2) ^ (3 / 2))
             End If
 
             Dim adjust As Single = 0.1
@@ -187,10 +187,10 @@ Imports BuildingQRARandom.SharpNeatLib.Maths
 
                     Dim Dist As Single = Distance(Me.Egress.Position.X, aPerson.Egress.Position.X, Me.Egress.Position.Y, aPerson.Egress.Position.Y)
 
-                    If Dist < max_radius AndAlso Me IsNot aPerson Then
+                    If Dist < MinSeparation AndAlso Me IsNot aPerson Then
 
-                        Dim aRadius As Single = max_radius
-                        Dim aMyRadius As Single = max_radius
+                        Dim aRadius As Single = MinSeparation
+                        Dim aMyRadius As Single = MinSeparation
                         [continue] = False
                         ' Tiny jitter keeps R above zero when two people share a point, since x_/R
                         ' and y_/R follow.
@@ -201,7 +201,7 @@ Imports BuildingQRARandom.SharpNeatLib.Maths
                         Dim Theta_y As Single = Math.Acos(y_ / R)
 
                         ' Sin(Asin(x/R)) and Cos(Acos(y/R)) are the unit vector, so each moves
-                        ' (max - Dist) / 2. For example, at Dist 0.4 and max 0.564, each moves
+                        ' (MinSeparation - Dist) / 2. For example, at Dist 0.4 and MinSeparation 0.564, each moves
                         ' 0.082 m.
                         Me.Egress.Position.X = Me.Egress.Position.X + ((aRadius - Dist) / 2) * Math.Sin(Theta_x)
                         Me.Egress.Position.Y = Me.Egress.Position.Y + ((aRadius - Dist) / 2) * Math.Cos(Theta_y)

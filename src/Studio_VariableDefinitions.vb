@@ -65,9 +65,7 @@ Public Class TTAMdataCls_00
         ''' 0.5 gives "Single : 0.5" plus CRLF.
         ''' </summary>
         Private Function AsString(ByVal aVarible As Object) As String
-            Dim strOutput
-            strOutput = aVarible.GetType.Name & " : " & aVarible
-            Return strOutput & vbCrLf
+            Return aVarible.GetType.Name & " : " & aVarible & vbCrLf
         End Function
 
         <Serializable()> Public Class cls_FnData
@@ -376,7 +374,7 @@ Public Class TTAMdataCls_00
 
                 Public AddDetectionToPremovement As Boolean = False
 
-                Public DetectionType As Integer = 0
+                Public DetectionType As Integer = DetectionMethod_.TimeDetection
 
                 Public Enum DetectionMethod_
                     TimeDetection = 0

@@ -224,9 +224,8 @@ Imports System.Math
             If Position.X < V_F.Position.X Then Position.X = V_F.Position.X
             ' Without an area, the outline snapping and both ramp adjustments are skipped.
             If V_F.MyArea Is Nothing Then Exit Sub
-            Dim AreaCoordinates = V_F.MyArea.Coordinates
             Dim PointsCopy As New List(Of Areas.Coordinate)
-            For Each item In AreaCoordinates
+            For Each item In V_F.MyArea.Coordinates
                 ' Area coordinates are relative to the zone, so they are shifted to absolute
                 ' before comparing with Position.
                 PointsCopy.Add(New Areas.Coordinate((item.X + V_F.Position.X), item.Y + V_F.Position.Y))

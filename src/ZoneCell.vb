@@ -96,8 +96,7 @@ Public Class ZoneCell
         ' The arguments are (dx, dy), so the angle runs clockwise from +Y in degrees. A cell
         ' straight along +X gives 90, one straight along +Y gives 0, and results stay within
         ' -180..180.
-        Dim Newangle As Single = CSng((Math.Atan2((aCell.X - X), (aCell.Y - Y))) / (Math.PI / 180))
-        Return Newangle
+        Return CSng((Math.Atan2((aCell.X - X), (aCell.Y - Y))) / (Math.PI / 180))
     End Function
 
     Public RemoveEdge As Boolean

@@ -32,15 +32,15 @@ Partial Public Class frm_EditData
 
     Private Sub PicArea_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles aZoomPicBox.MouseMove
         Dim picbox As ZoomPicBox = DirectCast(sender, ZoomPicBox)
-        Dim xblock As Single
-        Dim yblock As Single
+        Dim MouseX As Single
+        Dim MouseY As Single
 
-        xblock = aZoomPicBox.PointToClient(MousePosition).X
-        yblock = aZoomPicBox.PointToClient(MousePosition).Y
+        MouseX = aZoomPicBox.PointToClient(MousePosition).X
+        MouseY = aZoomPicBox.PointToClient(MousePosition).Y
 
         Dim pts(0) As PointF
-        pts(0).X = xblock
-        pts(0).Y = yblock
+        pts(0).X = MouseX
+        pts(0).Y = MouseY
         Dim matrix2 As New Matrix
         ' Client to image pixels, undoing scroll and zoom. Multiply prepends, so the scale runs
         ' first: (client - AutoScrollPosition) / zoom. With zoom 2, client X 100 and
@@ -53,12 +53,12 @@ Partial Public Class frm_EditData
         ' Image pixels to metres against the offset origin. X is negated when shown and Y is not,
         ' so Y grows upward on screen. With offset X 25, image X 75 and PixelsPerm 10, the X box
         ' shows (75 - 25) / 10 = 5.
-        xblock = (Convert.ToSingle(numOffsetX.Value) - pts(0).X) / PixelsPerm
-        yblock = (Convert.ToSingle(numOffsetY.Value) - pts(0).Y) / PixelsPerm
+        MouseX = (Convert.ToSingle(numOffsetX.Value) - pts(0).X) / PixelsPerm
+        MouseY = (Convert.ToSingle(numOffsetY.Value) - pts(0).Y) / PixelsPerm
 
 
-        txtX.Text = Format(-xblock, "#.##")
-        txtY.Text = Format(yblock, "#.##")
+        txtX.Text = Format(-MouseX, "#.##")
+        txtY.Text = Format(MouseY, "#.##")
 
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
@@ -68,8 +68,8 @@ Partial Public Class frm_EditData
                     Exit Sub
                 End If
 
-                Dim cx As String = Format(-xblock, "#.##")
-                Dim cy As String = Format(yblock, "#.##")
+                Dim cx As String = Format(-MouseX, "#.##")
+                Dim cy As String = Format(MouseY, "#.##")
 
                 ' The "#.##" format turns zero into an empty string, so an empty result is put
                 ' back as 0 before it reaches the grid.
@@ -98,24 +98,24 @@ Partial Public Class frm_EditData
         Dim nodecount As Integer = 0
         NodeIndex = Nothing
 
-        Dim xblock As Single
-        Dim yblock As Single
+        Dim MouseX As Single
+        Dim MouseY As Single
 
-        xblock = aZoomPicBox.PointToClient(MousePosition).X
-        yblock = aZoomPicBox.PointToClient(MousePosition).Y
+        MouseX = aZoomPicBox.PointToClient(MousePosition).X
+        MouseY = aZoomPicBox.PointToClient(MousePosition).Y
 
 
 
         Dim pts(0) As PointF
-        pts(0).X = xblock
-        pts(0).Y = yblock
+        pts(0).X = MouseX
+        pts(0).Y = MouseY
         Dim matrix2 As New Matrix
         matrix2.Translate(-((aZoomPicBox.AutoScrollPosition.X * 1) / aZoomPicBox._zoom), -((aZoomPicBox.AutoScrollPosition.Y * 1) / aZoomPicBox._zoom))
         matrix2.Multiply(New Matrix(1 / aZoomPicBox._zoom, 0, 0, 1 / aZoomPicBox._zoom, 0, 0))
         matrix2.TransformPoints(pts)
 
-        xblock = (Convert.ToSingle(numOffsetX.Value) - pts(0).X) / PixelsPerm
-        yblock = (Convert.ToSingle(numOffsetY.Value) - pts(0).Y) / PixelsPerm
+        MouseX = (Convert.ToSingle(numOffsetX.Value) - pts(0).X) / PixelsPerm
+        MouseY = (Convert.ToSingle(numOffsetY.Value) - pts(0).Y) / PixelsPerm
 
         Dim MouseOverBorder As Single = 0.5
 
@@ -135,10 +135,10 @@ Partial Public Class frm_EditData
                 ' A node is hit when the mouse lies inside a square box of half-width
                 ' MouseOverBorder metres around it. The first matching row wins, so of two
                 ' overlapping nodes the earlier row is picked.
-                If -xblock >= row.Cells(0).Value - MouseOverBorder And _
-                -xblock <= row.Cells(0).Value + MouseOverBorder _
-                AndAlso yblock >= row.Cells(1).Value - MouseOverBorder _
-                And yblock <= row.Cells(1).Value + MouseOverBorder Then
+                If -MouseX >= row.Cells(0).Value - MouseOverBorder And _
+                -MouseX <= row.Cells(0).Value + MouseOverBorder _
+                AndAlso MouseY >= row.Cells(1).Value - MouseOverBorder _
+                And MouseY <= row.Cells(1).Value + MouseOverBorder Then
 
                     NodeIndex = nodecount
                     aZoomPicBox.ContextMenuStrip = Menu
@@ -235,10 +235,10 @@ Partial Public Class frm_EditData
 
             DialogOpen.ShowDialog()
 
-            Dim dt As String = DialogOpen.FileName
+            Dim ChosenFile As String = DialogOpen.FileName
 
-            If dt <> "" Then
-                cmb.Items.Item(0) = dt
+            If ChosenFile <> "" Then
+                cmb.Items.Item(0) = ChosenFile
             End If
 
 
@@ -259,28 +259,28 @@ Partial Public Class frm_EditData
         num_WallNumber.Enabled = Not rad.Checked
 
         If rad.Checked Then
-            Dim a As DataTable = DataPointsFloor
+            Dim FloorTable As DataTable = DataPointsFloor
 
             ' The floor table gets its x and y Single columns only on first use, so existing
             ' points are kept.
             If DataPointsFloor.Columns.Count = 0 Then
 
-                a.Columns.Add("x", System.Type.GetType("System.Single"))
-                a.Columns.Add("y", System.Type.GetType("System.Single"))
+                FloorTable.Columns.Add("x", System.Type.GetType("System.Single"))
+                FloorTable.Columns.Add("y", System.Type.GetType("System.Single"))
 
             End If
 
-            dataPoints.DataSource = a
+            dataPoints.DataSource = FloorTable
         Else
 
             ' The wall list always holds at least one table before the grid is bound to it.
             If DataPointsWalls.Count = 0 Then
-                Dim a As New DataTable
-                a.Columns.Add("x", System.Type.GetType("System.Single"))
-                a.Columns.Add("y", System.Type.GetType("System.Single"))
+                Dim WallTable As New DataTable
+                WallTable.Columns.Add("x", System.Type.GetType("System.Single"))
+                WallTable.Columns.Add("y", System.Type.GetType("System.Single"))
 
 
-                DataPointsWalls.Add(a)
+                DataPointsWalls.Add(WallTable)
             End If
             dataPoints.DataSource = DataPointsWalls.Item(CInt(num_WallNumber.Value - 1D))
         End If
@@ -290,13 +290,13 @@ Partial Public Class frm_EditData
 
     Private Sub cmd_addWall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_addWall.Click
 
-        Dim b As New DataTable
+        Dim WallTable As New DataTable
 
 
-        b.Columns.Add("x", System.Type.GetType("System.Single"))
-        b.Columns.Add("y", System.Type.GetType("System.Single"))
+        WallTable.Columns.Add("x", System.Type.GetType("System.Single"))
+        WallTable.Columns.Add("y", System.Type.GetType("System.Single"))
 
-        DataPointsWalls.Add(b)
+        DataPointsWalls.Add(WallTable)
 
         ' Maximum must grow before Value is set, or the new value would be out of range and throw.
         ' Setting Value raises ValueChanged, which binds the grid to the new wall.
@@ -315,10 +315,10 @@ Partial Public Class frm_EditData
         ' At least one wall table always remains, so the control and the grid always have a table
         ' to point at.
         If DataPointsWalls.Count = 0 Then
-            Dim b As New DataTable
-            b.Columns.Add("x", System.Type.GetType("System.Single"))
-            b.Columns.Add("y", System.Type.GetType("System.Single"))
-            DataPointsWalls.Add(b)
+            Dim WallTable As New DataTable
+            WallTable.Columns.Add("x", System.Type.GetType("System.Single"))
+            WallTable.Columns.Add("y", System.Type.GetType("System.Single"))
+            DataPointsWalls.Add(WallTable)
             num_WallNumber.Maximum = 1
             num_WallNumber.Minimum = 1
             num_WallNumber.Value = 1

@@ -203,8 +203,8 @@ Partial Public Class frm_EditData
 
             Case "Exit"
                 'Create a new zone
-                Dim z As New Exits(Options, Nothing, Analysis)
-                With z
+                Dim NewExit As New Exits(Options, Nothing, Analysis)
+                With NewExit
                     .Name = Me.txt_ExitName.Text
                     .Width = Me.txt_ExitWidth.Text
                     ' Anything that is neither a door nor a stair is stored as a corridor.
@@ -227,14 +227,14 @@ Partial Public Class frm_EditData
                 End With
 
                 'Add  to collection
-                Analysis.AllExits = New Exits() {z}
+                Analysis.AllExits = New Exits() {NewExit}
 
 
             Case "Heat Release Rate"
 
-                Dim z As New HRRS(Options, Nothing)
+                Dim NewHRR As New HRRS(Options, Nothing)
 
-                With z
+                With NewHRR
                     .m2_Max = Me.txt_AreaOfFire.Text
                     .Q_UnitArea = Me.txt_HHRPerArea.Text
                     .UseZoneArea = Me.Chk_UseArea.Checked
@@ -274,12 +274,12 @@ Partial Public Class frm_EditData
 
                 End With
 
-                Analysis.AllHRRs = New HRRS() {z}
+                Analysis.AllHRRs = New HRRS() {NewHRR}
 
 
             Case "Ventilation"
-                Dim z As New Vents(Options, True)
-                With z
+                Dim NewVent As New Vents(Options, True)
+                With NewVent
                     .Nat.IsAvailable = chk_Natural.Checked
                     .Nat.m2_vent = txt_VentArea.Text
                     .Nat.m2_Inlet = txt_InletArea.Text
@@ -308,7 +308,7 @@ Partial Public Class frm_EditData
 
                     .Nat.ActivationValue = txt_NaturalValue.Text
 
-                    With z
+                    With NewVent
                         .Mech.IsAvailable = Chk_Mechanical.Checked
                         .Mech.m3s_vent = txt_Extract.Text
                         .Mech.m_Height = txt_Height.Text
@@ -325,7 +325,7 @@ Partial Public Class frm_EditData
                 End With
 
                 'Add  to collection
-                Analysis.AllVents = New Vents() {z}
+                Analysis.AllVents = New Vents() {NewVent}
 
             Case "Ramp/ Escalator"
 
@@ -374,24 +374,24 @@ Partial Public Class frm_EditData
 	
 	
 	Private Sub SortPointsClockwise(ByVal Reverse As Boolean)
-		Dim Point As New List(Of PointF)
-		Dim P As New List(Of Points)
+		Dim GridPoints As New List(Of PointF)
+		Dim PointsByDistance As New List(Of Points)
 		
         For Each DR As DataGridViewRow In Me.dataPoints.Rows
 			If DR.Cells(0).Value Is System.DBNull.Value = False AndAlso IsNumeric(DR.Cells(0).Value) Then
 				If DR.Cells(1).Value Is System.DBNull.Value = False AndAlso IsNumeric(DR.Cells(1).Value) Then
-					Point.Add(New PointF(DR.Cells(0).Value, DR.Cells(1).Value))
-					P.Add(New Points(New PointF(DR.Cells(0).Value, DR.Cells(1).Value), Point.Count - 1))
+					GridPoints.Add(New PointF(DR.Cells(0).Value, DR.Cells(1).Value))
+					PointsByDistance.Add(New Points(New PointF(DR.Cells(0).Value, DR.Cells(1).Value), GridPoints.Count - 1))
 				End If
 			End If
 			
 		Next 
 		
-		If Reverse Then Point.Reverse()
+		If Reverse Then GridPoints.Reverse()
 		
-		' Only P is sorted. Point keeps grid order, so the sort picks the start point but does not
+		' Only PointsByDistance is sorted. GridPoints keeps grid order, so the sort picks the start point but does not
 		' reorder the rest.
-		P.Sort(New Comparison(Of Points)(AddressOf SortOrgin))
+		PointsByDistance.Sort(New Comparison(Of Points)(AddressOf SortOrgin))
 		
 		DataPointsFloor.Rows.Clear()
 		With Me.DataPointsFloor
@@ -399,19 +399,19 @@ Partial Public Class frm_EditData
 			' Loading stays True only while the rows are rebuilt, and it is reset before the
 			' polygon is redrawn.
 			Loading = True
-			If Point.Count > 0 Then
-				' P(0).Index is the position in Point, before any reversal, of the point nearest the
+			If GridPoints.Count > 0 Then
+				' PointsByDistance(0).Index is the position in GridPoints, before any reversal, of the point nearest the
 				' origin, and it is used as the starting position.
-				Dim j As Integer = P(0).Index
+				Dim j As Integer = PointsByDistance(0).Index
 				
-				For i As Integer = 0 To Point.Count - 1
+				For i As Integer = 0 To GridPoints.Count - 1
 					Dim dr As DataRow = DataPointsFloor.NewRow
-					dr(0) = Point(j).X
-					dr(1) = Point(j).Y
+					dr(0) = GridPoints(j).X
+					dr(1) = GridPoints(j).Y
 					j += 1
 					' The walk starts at the row nearest the origin and wraps past the end; for
 					' example, with 5 points starting at index 3 the new order is 3, 4, 0, 1, 2.
-					If j >= Point.Count Then j = 0
+					If j >= GridPoints.Count Then j = 0
 					DataPointsFloor.Rows.Add(dr)
 				Next 
 			End If

@@ -379,7 +379,7 @@ Partial Public Class frm_EditData
     ''' callers must finish drawing from that list before calling it.
     ''' </summary>
     Private Function EnclosurePoints(ByVal PolygonPoints As List(Of PointF)) As PointF()
-        Dim Points As New List(Of PointF)
+        Dim Corners As New List(Of PointF)
         PolygonPoints.Sort(AddressOf SortX)
         Dim X1, X2, Y1, Y2 As Single
         X1 = PolygonPoints(0).X
@@ -387,12 +387,12 @@ Partial Public Class frm_EditData
         PolygonPoints.Sort(AddressOf SortY)
         Y1 = PolygonPoints(0).Y
         Y2 = PolygonPoints(PolygonPoints.Count - 1).Y
-        Points.Add(New PointF(X1, Y1))
-        Points.Add(New PointF(X1, Y2))
-        Points.Add(New PointF(X2, Y2))
-        Points.Add(New PointF(X2, Y1))
+        Corners.Add(New PointF(X1, Y1))
+        Corners.Add(New PointF(X1, Y2))
+        Corners.Add(New PointF(X2, Y2))
+        Corners.Add(New PointF(X2, Y1))
 
-        Return Points.ToArray
+        Return Corners.ToArray
     End Function
 
     Private Function SortX(ByVal A As PointF, ByVal B As PointF) As Integer
@@ -475,23 +475,23 @@ Partial Public Class frm_EditData
     End Sub
 
     Public Sub DeletePoint(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim aRow As System.Data.DataTable
-        aRow = dataPoints.DataSource
+        Dim PointsTable As System.Data.DataTable
+        PointsTable = dataPoints.DataSource
         ' NodeIndex is 1-based and is not range-checked here.
-        aRow.Rows.RemoveAt(NodeIndex - 1)
+        PointsTable.Rows.RemoveAt(NodeIndex - 1)
         DrawPolygon()
     End Sub
 
     Private Sub cmd_add_Click(sender As Object, e As EventArgs) Handles cmd_add.Click
         Try
-            Dim aRow As System.Data.DataTable
-            aRow = dataPoints.DataSource
+            Dim PointsTable As System.Data.DataTable
+            PointsTable = dataPoints.DataSource
 
             Dim dRow As DataRow
-            dRow = aRow.NewRow
+            dRow = PointsTable.NewRow
             ' The empty row goes above the current row. With no current row, the exception is
             ' swallowed and nothing is added.
-            aRow.Rows.InsertAt(dRow, dataPoints.CurrentRow.Index)
+            PointsTable.Rows.InsertAt(dRow, dataPoints.CurrentRow.Index)
 
             DrawPolygon()
         Catch ex As Exception
@@ -581,15 +581,15 @@ Partial Public Class frm_EditData
 
 
     Private Sub cmd_AddBlockageClick(sender As Object, e As EventArgs) Handles cmd_AddBlockage.Click
-        Dim frmEditExits As frm_EditBlockages
-        frmEditExits = New frm_EditBlockages(Options, TextBox, Me)
-        frmEditExits.ShowDialog()
-        If frmEditExits.DialogResult = DialogResult.OK Then
+        Dim frmEditBlockages As frm_EditBlockages
+        frmEditBlockages = New frm_EditBlockages(Options, TextBox, Me)
+        frmEditBlockages.ShowDialog()
+        If frmEditBlockages.DialogResult = DialogResult.OK Then
             ' Blockage entries are stored as name(x:y) using the dialog's coordinate text.
-            lst_ZoneBlockages.Items.Add(frmEditExits.Blockage + "(" + frmEditExits.txt_x.Text + ":" + frmEditExits.txt_y.Text + ")")
+            lst_ZoneBlockages.Items.Add(frmEditBlockages.Blockage + "(" + frmEditBlockages.txt_x.Text + ":" + frmEditBlockages.txt_y.Text + ")")
         End If
-        frmEditExits.Dispose()
-        frmEditExits = Nothing
+        frmEditBlockages.Dispose()
+        frmEditBlockages = Nothing
     End Sub
     Private Sub cmd_DeleteBlockageClick(sender As Object, e As EventArgs) Handles cmd_deleteBlockage.Click
         Dim i As Integer

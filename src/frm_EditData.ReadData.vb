@@ -74,15 +74,15 @@ Partial Public Class frm_EditData
 	End Function
 
 	Private Sub LoadSurface(ByVal Data As TTAMAnalysis, ByVal Type_ As String)
-		Dim mytext As String = "", tmpStr As String
-		Dim points() As String
+		Dim mytext As String = "", PointsText As String
+		Dim TextParts() As String
 		Dim aZone As Zones
 		Dim aExit As String
 		Dim aHRR As String
 		Dim aVent As String
 		Dim aBlockage As String
 		Dim aArea As Areas
-		Dim Coordinates As Areas.Coordinate
+		Dim FloorPoint As Areas.Coordinate
 		Dim WallCoordinates As List(Of Areas.Coordinate)
 		Dim tmpCoordinate As Areas.Coordinate
 		Dim aStair As Zones
@@ -172,23 +172,23 @@ Partial Public Class frm_EditData
 				' Points are joined as "X*Y:" and the last colon is trimmed. Each value is
 				' formatted "0.##", at most two decimals with no trailing zeros. For (1, 2.567)
 				' and (3, 4) this gives "1*2.57:3*4".
-				tmpStr = ""
-				For Each Coordinates In aArea.Coordinates
-					tmpStr = tmpStr & Format(Coordinates.X, "0.##") & "*" & Format(Coordinates.Y, "0.##") & ":"
+				PointsText = ""
+				For Each FloorPoint In aArea.Coordinates
+					PointsText = PointsText & Format(FloorPoint.X, "0.##") & "*" & Format(FloorPoint.Y, "0.##") & ":"
 				Next
 				' The Count check stops an empty list from calling Left with length -1. An empty
 				' list writes no Coordinates key.
-				If aArea.Coordinates.Count > 0 Then mytext = mytext & ", Coordinates = " & Strings.Left(tmpStr, tmpStr.Length - 1)
+				If aArea.Coordinates.Count > 0 Then mytext = mytext & ", Coordinates = " & Strings.Left(PointsText, PointsText.Length - 1)
 
 				'load the wall coordinate
 				For Each WallCoordinates In aArea.WallCoordinates
-					tmpStr = ""
+					PointsText = ""
 					For Each tmpCoordinate In WallCoordinates
-						tmpStr = tmpStr & Format(tmpCoordinate.X, "0.##") & "*" & Format(tmpCoordinate.Y, "0.##") & ":"
+						PointsText = PointsText & Format(tmpCoordinate.X, "0.##") & "*" & Format(tmpCoordinate.Y, "0.##") & ":"
 					Next
 					' A wall with no points adds no Wall key. Each non-empty wall adds its own
 					' Wall key, in list order.
-					If tmpStr.Length > 0 Then mytext = mytext & ", Wall = " & Strings.Left(tmpStr, tmpStr.Length - 1)
+					If PointsText.Length > 0 Then mytext = mytext & ", Wall = " & Strings.Left(PointsText, PointsText.Length - 1)
 				Next
 
 
@@ -458,11 +458,11 @@ Partial Public Class frm_EditData
 
 		'load data on screen
 		If Mode = "Edit" Then
-			ReDim points(2)
-			points(0) = TextBox.SelectedText
-			points(1) = Strings.Left(points(0), InStr(points(0), "<") - 1)
-			points(2) = Strings.Right(points(0), Len(points(0)) - InStr(points(0), ">"))
-			TextBox.SelectedText = points(1) & mytext & points(2)
+			ReDim TextParts(2)
+			TextParts(0) = TextBox.SelectedText
+			TextParts(1) = Strings.Left(TextParts(0), InStr(TextParts(0), "<") - 1)
+			TextParts(2) = Strings.Right(TextParts(0), Len(TextParts(0)) - InStr(TextParts(0), ">"))
+			TextBox.SelectedText = TextParts(1) & mytext & TextParts(2)
 		Else
 			' In Add mode the tag goes on its own line, with a line break on both sides,
 			' after the existing text.
@@ -474,11 +474,11 @@ Partial Public Class frm_EditData
 
 
 	Private Sub cmdDelete1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete1.Click
-		Dim x As Integer
+		Dim i As Integer
 
-		x = lst_ZoneExits.SelectedIndex
+		i = lst_ZoneExits.SelectedIndex
 		' SelectedIndex is -1 when nothing is selected. That case is skipped.
-		If x > -1 Then lst_ZoneExits.Items.RemoveAt(x)
+		If i > -1 Then lst_ZoneExits.Items.RemoveAt(i)
 
 	End Sub
 
@@ -555,19 +555,19 @@ Partial Public Class frm_EditData
 	''' </summary>
 	Private Sub cmb_Nat_ActivationType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Nat_ActivationType.SelectedIndexChanged
 		Dim aCmb As ComboBox = sender
-		Dim idx As Object
+		Dim ActivationItem As Object
 
-		idx = aCmb.SelectedItem
-		If (idx = "Time") Then
+		ActivationItem = aCmb.SelectedItem
+		If (ActivationItem = "Time") Then
 			lab_Units.Text = "Sec"
 			txt_NaturalValue.Enabled = True
-		ElseIf (idx = "Temperature") Then
+		ElseIf (ActivationItem = "Temperature") Then
 			lab_Units.Text = "C"
 			txt_NaturalValue.Enabled = True
-		ElseIf (idx = "Visibility") Then
+		ElseIf (ActivationItem = "Visibility") Then
 			lab_Units.Text = "m"
 			txt_NaturalValue.Enabled = True
-		ElseIf (idx = "Sprinklers") Then
+		ElseIf (ActivationItem = "Sprinklers") Then
 			lab_Units.Text = "n/a"
 			txt_NaturalValue.Enabled = False
 		End If

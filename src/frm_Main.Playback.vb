@@ -30,23 +30,23 @@ Partial Public Class frm_Main
         Dim i As Integer
         Dim FileName As String
         Dim Files As System.Collections.ObjectModel.ReadOnlyCollection(Of String)
-        Dim st As String
+        Dim MovieFolder As String
         If My.Computer.FileSystem.FileExists(My.Application.FileName) = False Then
             MsgBox("Please save the current file to create movies...", MsgBoxStyle.Information)
             Exit Sub
         Else
-            st = Strings.Left(My.Application.FileName, InStrRev(My.Application.FileName, "\"))
-            If My.Computer.FileSystem.DirectoryExists(st & "\Movies") Then
+            MovieFolder = Strings.Left(My.Application.FileName, InStrRev(My.Application.FileName, "\"))
+            If My.Computer.FileSystem.DirectoryExists(MovieFolder & "\Movies") Then
                 ' Old PNG frames are deleted permanently, so the folder holds only this run's
                 ' frames.
-                Files = My.Computer.FileSystem.GetFiles(st & "\Movies", FileIO.SearchOption.SearchTopLevelOnly, "*.PNG")
+                Files = My.Computer.FileSystem.GetFiles(MovieFolder & "\Movies", FileIO.SearchOption.SearchTopLevelOnly, "*.PNG")
                 For Each FileName In Files
                     My.Computer.FileSystem.DeleteFile(FileName, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                 Next
             Else
-                My.Computer.FileSystem.CreateDirectory(st & "\Movies")
+                My.Computer.FileSystem.CreateDirectory(MovieFolder & "\Movies")
             End If
-            st = st & "\Movies"
+            MovieFolder = MovieFolder & "\Movies"
         End If
 
         Dim FileNameNoExt As String = IO.Path.GetFileNameWithoutExtension(My.Application.FileName)
@@ -60,7 +60,7 @@ Partial Public Class frm_Main
             DirectX_.Render(cmb_GraphicZones.SelectedItem, i)
             ' The frame index is padded to four digits so files sort in play order; seconds = i ×
             ' TimeStepSmk, e.g. i = 12 with step 5 gives "0012 Name_Pic 60 sec.Png".
-            SurfaceLoader.Save(st & "\" & Format(i, "0000") & " " & FileNameNoExt & "_Pic " & i * SelectedCase.Options.Analysis.TimeStepSmk & " sec.Png", ImageFileFormat.Png, DirectX_.device.GetBackBuffer(0, 0, BackBufferType.Mono))
+            SurfaceLoader.Save(MovieFolder & "\" & Format(i, "0000") & " " & FileNameNoExt & "_Pic " & i * SelectedCase.Options.Analysis.TimeStepSmk & " sec.Png", ImageFileFormat.Png, DirectX_.device.GetBackBuffer(0, 0, BackBufferType.Mono))
             ' Lets the stop button's click be processed between frames.
             Application.DoEvents()
         Next
@@ -76,8 +76,7 @@ Partial Public Class frm_Main
     Private Sub link_VTT_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles link_VTT.LinkClicked
         Dim lnk As LinkLabel = sender
 
-        Dim FileName As String = lnk.Text
-        Process.Start(FileName)
+        Process.Start(lnk.Text)
     End Sub
 
     Private Sub cmdStopMovie_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_StopMovie.Click
@@ -243,8 +242,8 @@ Partial Public Class frm_Main
         If DirectX_ IsNot Nothing Then DirectX_.Render(cmb_GraphicZones.SelectedItem)
     End Sub
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        ' 27 is Escape, which disposes the form.
-        If Asc(e.KeyChar) = 27 Then
+        ' Escape disposes the form.
+        If Asc(e.KeyChar) = Keys.Escape Then
             Me.Dispose()
         End If
     End Sub

@@ -190,12 +190,12 @@ Public Class frm_Movie
     End Sub
     Private Sub TimeTrack_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimeTrack.Scroll
         Try
-            Dim TrackBar1 As TrackBar = CType(sender, TrackBar)
+            Dim trk As TrackBar = CType(sender, TrackBar)
 
-            ToolTip1.SetToolTip(TrackBar1, "Time: " & CDbl(TrackBar1.Value.ToString) * Options.Analysis.TimeStepSmk & "sec")
+            ToolTip1.SetToolTip(trk, "Time: " & CDbl(trk.Value.ToString) * Options.Analysis.TimeStepSmk & "sec")
 
             My.Application.frmMain.trk_Time.Value = TimeTrack.Value
-            SetCameraPosition(TrackBar1.Value * Options.Analysis.TimeStepSmk)
+            SetCameraPosition(trk.Value * Options.Analysis.TimeStepSmk)
 
             If My.Application.frmMain.DirectX_ Is Nothing = False Then
 
@@ -215,13 +215,13 @@ Public Class frm_Movie
     End Sub
 
     Private Sub TimeTrackEditor_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimeTrackEditor.Scroll
-        Dim TrackBar1 As TrackBar = CType(sender, TrackBar)
+        Dim trk As TrackBar = CType(sender, TrackBar)
 
-        ToolTip1.SetToolTip(TrackBar1, "Time: " & CDbl(TrackBar1.Value.ToString) * Options.Analysis.TimeStepSmk & "sec")
+        ToolTip1.SetToolTip(trk, "Time: " & CDbl(trk.Value.ToString) * Options.Analysis.TimeStepSmk & "sec")
 
         ' Only fills the text box, e.g. 12.5 s becomes "012.50". The row changes only through
         ' cmd_AddValues.
-        txt_TimeSec.Text = Format(CDbl(TrackBar1.Value.ToString) * Options.Analysis.TimeStepSmk, "000.00")
+        txt_TimeSec.Text = Format(CDbl(trk.Value.ToString) * Options.Analysis.TimeStepSmk, "000.00")
     End Sub
 
     ''' <summary>

@@ -141,8 +141,8 @@ Partial Public Class frm_Options
     End Sub
 
     Private Sub cmd_Graph_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Graph.Click, cmd_WalkingSpeed.Click
-        f = New frm_EgressRates(Me)
-        f.ShowDialog()
+        EgressRatesForm = New frm_EgressRates(Me)
+        EgressRatesForm.ShowDialog()
     End Sub
 
 End Class

@@ -220,7 +220,7 @@ Partial Public Class frm_Options
     ''' Not WithEvents, so events raised by this form cannot be handled with Handles clauses here.
     ''' It stays Nothing until assigned.
     ''' </summary>
-    Private f As frm_EgressRates
+    Private EgressRatesForm As frm_EgressRates
     Friend WithEvents chk_modifyMovingSlow As CheckBox
     Friend WithEvents Chk_IgnoreOverlapToOtherExits As CheckBox
     Friend WithEvents Label66 As Label

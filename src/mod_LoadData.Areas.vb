@@ -6,7 +6,7 @@ Partial Module mod_LoadData
     ''' first rejected entry.
     ''' </summary>
     Private Function LoadAreas(ByVal Lines As String(), ByVal ChkErrors As Boolean, ByRef Cp As Integer, ByRef TempA As TTAMAnalysis) As Boolean
-        Dim Data As Object, Totals As Object, bits As Object
+        Dim Data As Object, Fields As Object, bits As Object
         Dim tempCoord As Areas.Coordinate
 
         Try
@@ -24,22 +24,22 @@ Partial Module mod_LoadData
                     ' Keeps the text between the first "<" and first ">", e.g. "<TYPE=AREA,
                     ' N=HALL>" gives "TYPE=AREA, N=HALL".
                     ln = Mid(ln, InStr(ln, "<") + 1, InStr(ln, ">") - InStr(ln, "<") - 1)
-                    Totals = Split(ln, ",")
+                    Fields = Split(ln, ",")
 
-                    Data = Split(Trim(Totals(0)), "=")
+                    Data = Split(Trim(Fields(0)), "=")
 
                     ' With ChkErrors off, a line not starting with TYPE is still parsed. Its keys
                     ' apply to the last area.
                     If Trim(Data(0)) <> "TYPE" Then
                         If ChkErrors Then
-                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & Totals(0), MsgBoxStyle.Critical)
+                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & Fields(0), MsgBoxStyle.Critical)
                             LoadAreas = False
                             Exit Function
                         End If
                     End If
 
 
-                    For Each Data In Totals
+                    For Each Data In Fields
 
                         Data = Split(Data, "=")
 
@@ -92,8 +92,8 @@ Partial Module mod_LoadData
 
                                 TempA.AllAreas(UBound(TempA.AllAreas)).WallCoordinates(UBound(TempA.AllAreas(UBound(TempA.AllAreas)).WallCoordinates)) = New List(Of Areas.Coordinate)
 
-                                For Each dumb As String In bits
-                                    Dim bits2() As String = Split(dumb, "*")
+                                For Each PointText As String In bits
+                                    Dim bits2() As String = Split(PointText, "*")
 
                                     ' Fix truncates toward zero: 3.7 becomes 3 and -3.7 becomes
                                     ' -3.
@@ -111,8 +111,8 @@ Partial Module mod_LoadData
                             Case "COORDINATES"
                                 bits = Split(Data(1), ":")
 
-                                For Each dumb As String In bits
-                                    Dim bits2() As String = Split(dumb, "*")
+                                For Each PointText As String In bits
+                                    Dim bits2() As String = Split(PointText, "*")
                                     If Options.General.SnapToGrid = True Then
                                         bits2(0) = Fix(bits2(0))
                                         bits2(1) = Fix(bits2(1))

@@ -1,8 +1,8 @@
 Partial Module mod_LoadData
 
-    Private Structure Items
+    Private Structure LandingDistance
         Dim distance As Single
-        Dim Value As Integer
+        Dim Landing As Integer
     End Structure
 
    
@@ -15,45 +15,45 @@ Partial Module mod_LoadData
     Private Function LoadExits(ByVal Lines As String(), ByVal ChkErrors As Boolean, ByRef Cp As Integer, ByVal aTemp As TTAMAnalysis) As Boolean
         Try
             Dim i As Integer
-            Dim x As String
-            Dim Out As Object, ln As Object
-            For Each x In Lines
-                x = UCase(x)
+            Dim Line As String
+            Dim Pair As Object, Fields As Object
+            For Each Line In Lines
+                Line = UCase(Line)
                 'If there is anything other than a space between the V/N & the first <
-                If InStr(x, "<") < InStr(x, ">") And Not InStr(x, "<") = 0 Then
+                If InStr(Line, "<") < InStr(Line, ">") And Not InStr(Line, "<") = 0 Then
                     'Remove all spaces
-                    Replace(x, " ", "")
+                    Replace(Line, " ", "")
                     ' Takes the text between the first "<" and first ">", e.g. "V
                     ' <TYPE=EXIT,W=1.2,N=MAIN>" gives "TYPE=EXIT,W=1.2,N=MAIN".
-                    x = Mid(x, InStr(x, "<") + 1, InStr(x, ">") - InStr(x, "<") - 1)
-                    ln = Split(x, ",")
-                    Out = Split(Trim(CStr(ln(0))), "=")
+                    Line = Mid(Line, InStr(Line, "<") + 1, InStr(Line, ">") - InStr(Line, "<") - 1)
+                    Fields = Split(Line, ",")
+                    Pair = Split(Trim(CStr(Fields(0))), "=")
                     'First variable must be the type
-                    If Not Trim(CStr(Out(0))) = "TYPE" Then
+                    If Not Trim(CStr(Pair(0))) = "TYPE" Then
                         ' With ChkErrors False the line is still parsed, so its keys go to the
                         ' last exit appended.
                         If ChkErrors = True Then
-                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & ln(0), MsgBoxStyle.Critical)
+                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & Fields(0), MsgBoxStyle.Critical)
                             LoadExits = False
                             Exit Function
                         End If
                     End If
-                    For Each Out In ln
-                        Out = Split(CStr(Out), "=")
+                    For Each Pair In Fields
+                        Pair = Split(CStr(Pair), "=")
                         ' A pair without "=" always fails, with a message only when ChkErrors is
                         ' True.
-                        If UBound(Out) < 1 Then
+                        If UBound(Pair) < 1 Then
                             If ChkErrors = True Then
-                                MsgBox("An unrecognised input was found please correct:" & vbCr & Out(0), MsgBoxStyle.Critical)
+                                MsgBox("An unrecognised input was found please correct:" & vbCr & Pair(0), MsgBoxStyle.Critical)
                             End If
                             LoadExits = False
                             Exit Function
                         End If
-                        Out(0) = Trim(CStr(Out(0)))
-                        Out(1) = Trim(CStr(Out(1)))
-                        Select Case Out(0)
+                        Pair(0) = Trim(CStr(Pair(0)))
+                        Pair(1) = Trim(CStr(Pair(1)))
+                        Select Case Pair(0)
                             Case "TYPE"
-                                Select Case Out(1)
+                                Select Case Pair(1)
                                     Case "EXIT"
                                         'Data
                                         ReDim Preserve aTemp.AllExits(UBound(aTemp.AllExits) + 1)
@@ -69,8 +69,8 @@ Partial Module mod_LoadData
                                         Exit Function
                                 End Select
                             Case "EXIT_WIDTH", "W"
-                                If IsNumeric(Out(1)) Then
-                                    aTemp.AllExits(UBound(aTemp.AllExits)).Width = CSng(Out(1))
+                                If IsNumeric(Pair(1)) Then
+                                    aTemp.AllExits(UBound(aTemp.AllExits)).Width = CSng(Pair(1))
                                 Else
                                     LoadExits = False
                                     Exit Function
@@ -78,7 +78,7 @@ Partial Module mod_LoadData
                             Case "EXIT_TYPE"
                                 ' Unrecognised values are ignored, leaving the exit's existing
                                 ' type.
-                                Select Case Out(1)
+                                Select Case Pair(1)
                                     Case "DOOR"
                                         aTemp.AllExits(UBound(aTemp.AllExits)).ExitType = Exits.Type.Door
                                     Case "CORRIDOR"
@@ -87,27 +87,27 @@ Partial Module mod_LoadData
                                         aTemp.AllExits(UBound(aTemp.AllExits)).ExitType = Exits.Type.Stair
                                 End Select
                             Case "VENTPROB"
-                                aTemp.AllExits(UBound(aTemp.AllExits)).ProbablityVent = CSng(Out(1))
+                                aTemp.AllExits(UBound(aTemp.AllExits)).ProbablityVent = CSng(Pair(1))
                             Case "ALLOCATEDEXIT"
-                                aTemp.AllExits(UBound(aTemp.AllExits)).AllocationType = CInt(Out(1))
+                                aTemp.AllExits(UBound(aTemp.AllExits)).AllocationType = CInt(Pair(1))
                             Case "EXITTOALLOCATE"
-                                aTemp.AllExits(UBound(aTemp.AllExits)).ExitToAllocate = CStr(Out(1))
+                                aTemp.AllExits(UBound(aTemp.AllExits)).ExitToAllocate = CStr(Pair(1))
                             Case "START"
-                                aTemp.AllExits(UBound(aTemp.AllExits)).OnOff.Start = CSng(Out(1))
+                                aTemp.AllExits(UBound(aTemp.AllExits)).OnOff.Start = CSng(Pair(1))
                             Case "ONDURATION"
-                                aTemp.AllExits(UBound(aTemp.AllExits)).OnOff.On_ = CSng(Out(1))
+                                aTemp.AllExits(UBound(aTemp.AllExits)).OnOff.On_ = CSng(Pair(1))
                             Case "OFFDURATION"
-                                aTemp.AllExits(UBound(aTemp.AllExits)).OnOff.Off = CSng(Out(1))
+                                aTemp.AllExits(UBound(aTemp.AllExits)).OnOff.Off = CSng(Pair(1))
                             Case "ALWAYSTAKE"
-                                aTemp.AllExits(UBound(aTemp.AllExits)).AlwaysTake = CBool(Out(1))
+                                aTemp.AllExits(UBound(aTemp.AllExits)).AlwaysTake = CBool(Pair(1))
                             Case "NAME", "N"
-                                If Len(Out(1)) > 0 Then
+                                If Len(Pair(1)) > 0 Then
                                     ' Recapitalises the upper-cased input, e.g. "MAIN" becomes
                                     ' "Main".
-                                    aTemp.AllExits(UBound(aTemp.AllExits)).Name = UCase(Left(CStr(Out(1)), 1)) & LCase(Right(CStr(Out(1)), Len(Out(1)) - 1))
+                                    aTemp.AllExits(UBound(aTemp.AllExits)).Name = UCase(Left(CStr(Pair(1)), 1)) & LCase(Right(CStr(Pair(1)), Len(Pair(1)) - 1))
                                 Else
                                     If ChkErrors = True Then
-                                        MsgBox("An exit must have a name:" & vbCr & Out(1), MsgBoxStyle.Critical)
+                                        MsgBox("An exit must have a name:" & vbCr & Pair(1), MsgBoxStyle.Critical)
                                         LoadExits = False
                                         Exit Function
                                     Else
@@ -117,17 +117,17 @@ Partial Module mod_LoadData
                                 ' Runs even when ChkErrors is False, and compares the upper-cased
                                 ' input (e.g. "MAIN"), so an empty name also counts and a second
                                 ' one fails. AvailableExits must exist before the call.
-                                If AvailableExits.Contains(CStr(Out(1))) Then
-                                    MsgBox("An Exit has been named with the same name as another exit.  This is not permitted: " & vbCr & Out(1), MsgBoxStyle.Critical)
+                                If AvailableExits.Contains(CStr(Pair(1))) Then
+                                    MsgBox("An Exit has been named with the same name as another exit.  This is not permitted: " & vbCr & Pair(1), MsgBoxStyle.Critical)
                                     LoadExits = False
                                     Exit Function
                                 Else
-                                    AvailableExits.Add(CStr(Out(1)))
+                                    AvailableExits.Add(CStr(Pair(1)))
                                 End If
 
                             Case Else
                                 If ChkErrors = True Then
-                                    MsgBox("An unrecognised input was found please correct:" & vbCr & Out(0), MsgBoxStyle.Critical)
+                                    MsgBox("An unrecognised input was found please correct:" & vbCr & Pair(0), MsgBoxStyle.Critical)
                                 End If
                                 LoadExits = False
                                 Exit Function

@@ -47,7 +47,7 @@ Partial Module mod_LoadData
                     ' previous HRR. This is enforced only when ChkErrors is set.
                     If Not Trim(item(0)) = "TYPE" Then
                         If ChkErrors Then
-                            MsgBox("The first variable (only) should be declared as 'Type' :" & Chr(13) & Items(0), MsgBoxStyle.Critical)
+                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & Items(0), MsgBoxStyle.Critical)
                             Return False
                         End If
                     End If
@@ -65,7 +65,7 @@ Partial Module mod_LoadData
                         ' message depends on it.
                         If UBound(item) < 1 Then
                             If ChkErrors Then
-                                MsgBox("An unrecognised input was found please correct:" & Chr(13) & item(0), MsgBoxStyle.Critical)
+                                MsgBox("An unrecognised input was found please correct:" & vbCr & item(0), MsgBoxStyle.Critical)
                             End If
                             Return False
                         End If
@@ -195,8 +195,8 @@ Partial Module mod_LoadData
                                 ' number makes CType throw, and the Catch below reports it.
                                 Dim dqdt As Object = Split(item(1), ":")
                                 TempA.AllHRRs(UBound(TempA.AllHRRs)).dQ = New List(Of Single)()
-                                For Each i As String In dqdt
-                                    TempA.AllHRRs(UBound(TempA.AllHRRs)).dQ.Add(CType(i, Single))
+                                For Each dqText As String In dqdt
+                                    TempA.AllHRRs(UBound(TempA.AllHRRs)).dQ.Add(CType(dqText, Single))
                                 Next
 
                             Case "FILEPATH"
@@ -211,7 +211,7 @@ Partial Module mod_LoadData
                                     TempA.AllHRRs(UBound(TempA.AllHRRs)).Name = UCase(Microsoft.VisualBasic.Left(item(1), 1)) & LCase(Microsoft.VisualBasic.Right(item(1), Len(item(1)) - 1))
                                 Else
                                     If ChkErrors Then
-                                        MsgBox("A HRR must have a name:" & Chr(13) & item(1), MsgBoxStyle.Critical)
+                                        MsgBox("A HRR must have a name:" & vbCr & item(1), MsgBoxStyle.Critical)
                                     End If
                                     TempA.AllHRRs(UBound(TempA.AllHRRs)).Name = ""
                                     Return False
@@ -222,7 +222,7 @@ Partial Module mod_LoadData
                                 If AvailableHRR.Contains(item(1)) Then
                                     ' GUI Hate spilt streams the same name.
                                     If ChkErrors Then
-                                        MsgBox("A HRR has been named with the same name as another HRR.  This is not permitted: " & Chr(13) & item(1), MsgBoxStyle.Critical)
+                                        MsgBox("A HRR has been named with the same name as another HRR.  This is not permitted: " & vbCr & item(1), MsgBoxStyle.Critical)
                                     End If
                                     Return False
                                 Else
@@ -230,7 +230,7 @@ Partial Module mod_LoadData
                                 End If
                             Case Else
                                 If ChkErrors Then
-                                    MsgBox("An unrecognised input was found please correct:" & Chr(13) & item(0), MsgBoxStyle.Critical)
+                                    MsgBox("An unrecognised input was found please correct:" & vbCr & item(0), MsgBoxStyle.Critical)
                                 End If
                                 Return False
                         End Select

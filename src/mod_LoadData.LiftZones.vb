@@ -17,7 +17,7 @@ Partial Module mod_LoadData
         Dim TimeToEmptyQ As Single
         ' Number of smoke time steps; CInt rounds to the nearest whole step, e.g. AnalysisTime 600
         ' / TimeStepSmk 2 = 300, so each ReDim below gives indices 0 to 300.
-        Dim TotalTime As Integer = CInt(Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk)
+        Dim LastStep As Integer = CInt(Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk)
 
         '-------------------------------
         ' Add the two lift zones to the zone array.
@@ -45,9 +45,9 @@ Partial Module mod_LoadData
             ZoneLiftShaft.Name = ZoneFrom.Name
 
 
-            ReDim ZoneLiftShaft.DeltaP(TotalTime)
-            ReDim ZoneLiftShaft.DeltaD(TotalTime)
-            ReDim ZoneLiftShaft.DeltaQueuing(TotalTime)
+            ReDim ZoneLiftShaft.DeltaP(LastStep)
+            ReDim ZoneLiftShaft.DeltaD(LastStep)
+            ReDim ZoneLiftShaft.DeltaQueuing(LastStep)
 
             With TempA
                 ' AllZones must already be allocated, because UBound fails on Nothing; each lift
@@ -96,9 +96,9 @@ Partial Module mod_LoadData
 
                 .Lift.TimeToMaxSpeed = ZoneFrom.Lift.TimeToMaxSpeed
 
-                ReDim ZoneLiftCar.DeltaP(TotalTime)
-                ReDim ZoneLiftCar.DeltaD(TotalTime)
-                ReDim ZoneLiftCar.DeltaQueuing(TotalTime)
+                ReDim ZoneLiftCar.DeltaP(LastStep)
+                ReDim ZoneLiftCar.DeltaD(LastStep)
+                ReDim ZoneLiftCar.DeltaQueuing(LastStep)
 
             End With
 
@@ -130,7 +130,7 @@ Partial Module mod_LoadData
     ''' <summary>
     ''' Orders items by ascending distance.
     ''' </summary>
-    Private Function CompareDistance(ByVal x As Items, ByVal y As Items) As Integer
+    Private Function CompareDistance(ByVal x As LandingDistance, ByVal y As LandingDistance) As Integer
         If x.distance >= y.distance Then
             Return 1
         Else

@@ -7,13 +7,13 @@ Partial Module mod_LoadData
     ''' </summary>
     Private Function LoadLifts(ByVal Lines() As String, ByVal ChkErrors As Boolean, ByRef Cp As Integer, ByRef TempA As TTAMAnalysis) As Boolean
 
-        Dim temp As Object, line As String
+        Dim Pair As Object, line As String
         Dim datum
         Dim rawdata As Object
-        Dim cm As Integer
+        Dim VentChar As Integer
         Dim newExit As Exits.ExitData
-        Dim cExitOffset As String
-        Dim Direction As Integer
+        Dim cLocationSpec As String
+        Dim ExitChar As Integer
         Dim rawExitData As Object
         Dim ventDetails As Object
         Dim aVent As Vents
@@ -33,9 +33,9 @@ Partial Module mod_LoadData
                     ' For example, "<TYPE=LIFT, L=2>" gives "TYPE=LIFT, L=2".
                     line = Mid(line, InStr(line, "<") + 1, (InStr(line, ">") - InStr(line, "<")) - 1)
                     rawdata = Split(line, ",")
-                    temp = Split(Trim(rawdata(0)), "=")
+                    Pair = Split(Trim(rawdata(0)), "=")
                     'We expect the first data to be a Type variable.
-                    If Trim(temp(0)) <> "TYPE" Then
+                    If Trim(Pair(0)) <> "TYPE" Then
                         ' With ChkErrors off, a line whose first pair is not TYPE is still read
                         ' pair by pair.
                         If ChkErrors = True Then
@@ -45,24 +45,24 @@ Partial Module mod_LoadData
                     End If
                     ' Every key other than TYPE writes to the last element of AllLifts, so the
                     ' line relies on TYPE=LIFT having come first.
-                    For Each temp In rawdata
+                    For Each Pair In rawdata
                         'Split the data into name/value pairs    
-                        temp = Split(temp, "=")
+                        Pair = Split(Pair, "=")
                         'Check that we have at least 2 values
-                        If UBound(temp) < 1 Then
+                        If UBound(Pair) < 1 Then
                             ' A pair with no "=" fails the load even when ChkErrors is off; only
                             ' the message is suppressed.
                             If ChkErrors = True Then
-                                MsgBox("An unrecognised input was found please correct:" & vbCr & temp(0), MsgBoxStyle.Critical)
+                                MsgBox("An unrecognised input was found please correct:" & vbCr & Pair(0), MsgBoxStyle.Critical)
                             End If
                             Return (False)
                         End If
-                        temp(0) = Trim(temp(0))
-                        temp(1) = Trim(temp(1))
-                        Select Case temp(0)
+                        Pair(0) = Trim(Pair(0))
+                        Pair(1) = Trim(Pair(1))
+                        Select Case Pair(0)
                             Case "TYPE"
                                 'Testing what type of data we are going to have
-                                Select Case temp(1)
+                                Select Case Pair(1)
                                     Case "LIFT"
                                         ReDim Preserve TempA.AllLifts(UBound(TempA.AllLifts) + 1)
                                         TempA.AllLifts(UBound(TempA.AllLifts)) = New Zones(Options, True, False)
@@ -81,13 +81,13 @@ Partial Module mod_LoadData
                                 End Select
 
                             Case "LENGTH", "L"
-                                TempA.AllLifts(UBound(TempA.AllLifts)).Length = temp(1)
+                                TempA.AllLifts(UBound(TempA.AllLifts)).Length = Pair(1)
 
                             Case "WIDTH", "W"
-                                TempA.AllLifts(UBound(TempA.AllLifts)).Width = temp(1)
+                                TempA.AllLifts(UBound(TempA.AllLifts)).Width = Pair(1)
 
                             Case "HEIGHT", "H"
-                                TempA.AllLifts(UBound(TempA.AllLifts)).Height = temp(1)
+                                TempA.AllLifts(UBound(TempA.AllLifts)).Height = Pair(1)
 
                             Case "FLOORS", "F"
                                 'Do nothing here, as we do not need to know
@@ -96,7 +96,7 @@ Partial Module mod_LoadData
 
                                 ' Any value other than the four listed leaves the lift's current
                                 ' direction unchanged.
-                                Select Case temp(1)
+                                Select Case Pair(1)
                                     Case "TOP"
                                         TempA.AllLifts(UBound(TempA.AllLifts)).ExitToStairLiftDirection = Zones.Direction.North
                                     Case "BOTTOM"
@@ -111,7 +111,7 @@ Partial Module mod_LoadData
                                 ' ORIGIN is X:Y:Z. With snapping on, Fix truncates toward zero, so
                                 ' "1.7:-2.2:0" becomes 1, -2, 0. Fewer than three parts throws,
                                 ' and the Catch below reports it.
-                                datum = Split(temp(1), ":")
+                                datum = Split(Pair(1), ":")
                                 If Options.General.SnapToGrid = True Then
                                     datum(0) = Fix(datum(0))
                                     datum(1) = Fix(datum(1))
@@ -124,7 +124,7 @@ Partial Module mod_LoadData
                             Case "EXIT", "E"
                                 ' The value has the form Name(spec):Zone. With no ":",
                                 ' rawExitData(1) throws, and the Catch below reports it.
-                                rawExitData = Split(temp(1), ":")
+                                rawExitData = Split(Pair(1), ":")
                                 'Now we have to create a whole new exit data and add it to the list!!!
                                 newExit = New Exits.ExitData
                                 rawExitData(0) = Trim(rawExitData(0))
@@ -137,28 +137,28 @@ Partial Module mod_LoadData
 
                                 'Let's see whether or not we can input a direction 
                                 'or a specific distance along a wall
-                                cExitOffset = ""
+                                cLocationSpec = ""
                                 ' The spec is the text between the first "(" and the last ")" in
                                 ' the exit name.
                                 If InStr(rawExitData(0), "(") < InStr(rawExitData(0), ")") And InStr(rawExitData(0), "(") <> 0 Then
                                     'Let's see if there is an exit direction
                                     'Let's try and find the offset or 'w'also...
-                                    cExitOffset = Left(rawExitData(0), InStrRev(rawExitData(0), ")") - 1)
+                                    cLocationSpec = Left(rawExitData(0), InStrRev(rawExitData(0), ")") - 1)
                                     ' For example, "DOOR1(N2.5)" gives a spec of "N2.5" and leaves
                                     ' the name as "DOOR1".
-                                    cExitOffset = Right(cExitOffset, cExitOffset.Length - cExitOffset.IndexOf("(") - 1)
-                                    rawExitData(0) = Trim(Replace(rawExitData(0), "(" & cExitOffset & ")", ""))
-                                    cExitOffset = Trim(cExitOffset)
+                                    cLocationSpec = Right(cLocationSpec, cLocationSpec.Length - cLocationSpec.IndexOf("(") - 1)
+                                    rawExitData(0) = Trim(Replace(rawExitData(0), "(" & cLocationSpec & ")", ""))
+                                    cLocationSpec = Trim(cLocationSpec)
                                     ' A purely numeric spec sets only the offset, and the
                                     ' direction stays Automatic.
-                                    If IsNumeric(cExitOffset) Then
-                                        newExit.Offset = CSng(cExitOffset)
+                                    If IsNumeric(cLocationSpec) Then
+                                        newExit.Offset = CSng(cLocationSpec)
                                     Else
                                         ' Only the first letter decides the direction. "X" gives
                                         ' Automatic, and any later letters are ignored.
-                                        For Direction = 0 To cExitOffset.Length - 1
-                                            If Char.IsLetter(cExitOffset(Direction)) Then
-                                                Select Case UCase(cExitOffset(Direction))
+                                        For ExitChar = 0 To cLocationSpec.Length - 1
+                                            If Char.IsLetter(cLocationSpec(ExitChar)) Then
+                                                Select Case UCase(cLocationSpec(ExitChar))
                                                     Case "N"
                                                         newExit.Direction = Exits.ExitData.OutsideDirection.North
                                                     Case "E"
@@ -178,9 +178,9 @@ Partial Module mod_LoadData
                                         Dim cDistance As String = ""
                                         ' Digits and dots are gathered from anywhere in the spec.
                                         ' "N2.5" gives 2.5, while "N" alone or "1.2.3" gives 0.
-                                        For Direction = 0 To cExitOffset.Length - 1
-                                            If Char.IsNumber(cExitOffset(Direction)) Or cExitOffset(Direction).ToString = "." Then
-                                                cDistance &= cExitOffset(Direction)
+                                        For ExitChar = 0 To cLocationSpec.Length - 1
+                                            If Char.IsNumber(cLocationSpec(ExitChar)) Or cLocationSpec(ExitChar).ToString = "." Then
+                                                cDistance &= cLocationSpec(ExitChar)
                                             End If
                                         Next
                                         If IsNumeric(cDistance) = True Then
@@ -196,16 +196,16 @@ Partial Module mod_LoadData
                                 TempA.AllLifts(UBound(TempA.AllLifts)).ExitTo_.Add(newExit)
                                 ' The reference keeps the trimmed spec, for example
                                 ' "DOOR1(N2.5):ZONE2", so the spec can be recovered later.
-                                If cExitOffset = "" Then
+                                If cLocationSpec = "" Then
                                     TempA.AllLifts(UBound(TempA.AllLifts)).MyExits_Ref.Add(rawExitData(0) & ":" & rawExitData(1))
                                 Else
-                                    TempA.AllLifts(UBound(TempA.AllLifts)).MyExits_Ref.Add(rawExitData(0) & "(" & cExitOffset & ")" & ":" & rawExitData(1))
+                                    TempA.AllLifts(UBound(TempA.AllLifts)).MyExits_Ref.Add(rawExitData(0) & "(" & cLocationSpec & ")" & ":" & rawExitData(1))
 
                                 End If
 
                             ' Vents use the same Name(spec):Zone syntax and parsing as exits.
                             Case "VENT", "V"
-                                ventDetails = Split(temp(1), ":")
+                                ventDetails = Split(Pair(1), ":")
                                 aVent = New Vents(Options, True)
                                 'Very often we will have not declared a direction
                                 aVent.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.Automatic
@@ -213,20 +213,20 @@ Partial Module mod_LoadData
 
                                 'Let's see whether or not we can input a direction 
                                 'or a specific distance along a wall
-                                cExitOffset = ""
+                                cLocationSpec = ""
                                 If InStr(ventDetails(0), "(") < InStr(ventDetails(0), ")") And InStr(ventDetails(0), "(") <> 0 Then
                                     'Let's see if there is an exit direction
                                     'Let's try and find the offset or 'w'also...
-                                    cExitOffset = Left(ventDetails(0), InStrRev(ventDetails(0), ")") - 1)
-                                    cExitOffset = Right(cExitOffset, cExitOffset.Length - cExitOffset.IndexOf("(") - 1)
-                                    ventDetails(0) = Trim(Replace(ventDetails(0), "(" & cExitOffset & ")", ""))
-                                    cExitOffset = Trim(cExitOffset)
-                                    If IsNumeric(cExitOffset) Then
-                                        aVent.myLandE.Offset = CSng(cExitOffset)
+                                    cLocationSpec = Left(ventDetails(0), InStrRev(ventDetails(0), ")") - 1)
+                                    cLocationSpec = Right(cLocationSpec, cLocationSpec.Length - cLocationSpec.IndexOf("(") - 1)
+                                    ventDetails(0) = Trim(Replace(ventDetails(0), "(" & cLocationSpec & ")", ""))
+                                    cLocationSpec = Trim(cLocationSpec)
+                                    If IsNumeric(cLocationSpec) Then
+                                        aVent.myLandE.Offset = CSng(cLocationSpec)
                                     Else
-                                        For cm = 0 To cExitOffset.Length - 1
-                                            If Char.IsLetter(cExitOffset(cm)) Then
-                                                Select Case UCase(cExitOffset(cm))
+                                        For VentChar = 0 To cLocationSpec.Length - 1
+                                            If Char.IsLetter(cLocationSpec(VentChar)) Then
+                                                Select Case UCase(cLocationSpec(VentChar))
                                                     Case "N"
                                                         aVent.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.North
                                                     Case "E"
@@ -243,9 +243,9 @@ Partial Module mod_LoadData
                                         Next
                                         'Let's try and find the distance into the zone
                                         Dim cDistance As String = ""
-                                        For cm = 0 To cExitOffset.Length - 1
-                                            If Char.IsNumber(cExitOffset(cm)) Or cExitOffset(cm).ToString = "." Then
-                                                cDistance &= cExitOffset(cm)
+                                        For VentChar = 0 To cLocationSpec.Length - 1
+                                            If Char.IsNumber(cLocationSpec(VentChar)) Or cLocationSpec(VentChar).ToString = "." Then
+                                                cDistance &= cLocationSpec(VentChar)
                                             End If
                                         Next
                                         If IsNumeric(cDistance) = True Then
@@ -266,38 +266,38 @@ Partial Module mod_LoadData
                                 End If
                                 TempA.AllLifts(UBound(TempA.AllLifts)).MyVents.Add(aVent)
 
-                                If cExitOffset = "" Then
+                                If cLocationSpec = "" Then
                                     TempA.AllLifts(UBound(TempA.AllLifts)).MyVents_Ref.Add(ventDetails(0) & ":" & ventDetails(1))
                                 Else
-                                    TempA.AllLifts(UBound(TempA.AllLifts)).MyVents_Ref.Add(ventDetails(0) & "(" & cExitOffset & ")" & ":" & ventDetails(1))
+                                    TempA.AllLifts(UBound(TempA.AllLifts)).MyVents_Ref.Add(ventDetails(0) & "(" & cLocationSpec & ")" & ":" & ventDetails(1))
                                 End If
 
 
                             Case "SPEED"
-                                TempA.AllLifts(UBound(TempA.AllLifts)).Lift.Speed = temp(1)
+                                TempA.AllLifts(UBound(TempA.AllLifts)).Lift.Speed = Pair(1)
 
                             Case "MAXWAITTIME"
-                                TempA.AllLifts(UBound(TempA.AllLifts)).Lift.MaxTimeWaiting = temp(1)
+                                TempA.AllLifts(UBound(TempA.AllLifts)).Lift.MaxTimeWaiting = Pair(1)
 
                             Case "DOOROPENTIME"
-                                TempA.AllLifts(UBound(TempA.AllLifts)).Lift.TimeDoorsOpen = temp(1)
+                                TempA.AllLifts(UBound(TempA.AllLifts)).Lift.TimeDoorsOpen = Pair(1)
 
                             Case "TIMETOMAXSPEED"
-                                TempA.AllLifts(UBound(TempA.AllLifts)).Lift.TimeToMaxSpeed = temp(1)
+                                TempA.AllLifts(UBound(TempA.AllLifts)).Lift.TimeToMaxSpeed = Pair(1)
 
                             Case "NAME", "N"
                                 'Check if we've already named this item or if it has zero length
 
                                 'Always make sure the first letter has a Capital
 
-                                If Len(temp(1)) > 0 Then
+                                If Len(Pair(1)) > 0 Then
                                     ' Because the line was upper-cased, "LIFTA" becomes "Lifta".
-                                    TempA.AllLifts(UBound(TempA.AllLifts)).Name = UCase(Left$(temp(1), 1)) & LCase(Right$(temp(1), Len(temp(1)) - 1))
+                                    TempA.AllLifts(UBound(TempA.AllLifts)).Name = UCase(Left$(Pair(1), 1)) & LCase(Right$(Pair(1), Len(Pair(1)) - 1))
                                 Else
                                     ' With ChkErrors off, an empty name is stored as "", and the
                                     ' duplicate check below still runs on it.
                                     If ChkErrors = True Then
-                                        MsgBox("A Lift must have a name:" & vbCr & temp(1), MsgBoxStyle.Critical)
+                                        MsgBox("A Lift must have a name:" & vbCr & Pair(1), MsgBoxStyle.Critical)
                                         Return (False)
                                     Else
                                         'We need to make sure that we do get a name.
@@ -310,18 +310,18 @@ Partial Module mod_LoadData
                                 ' name. This check reports and fails even when ChkErrors is off. A
                                 ' second unnamed item with ChkErrors off also fails here, because
                                 ' "" was added for the first.
-                                If AvailableFloorsAndStairsAndRampsAndExits.Contains(temp(1)) Then
+                                If AvailableFloorsAndStairsAndRampsAndExits.Contains(Pair(1)) Then
                                     'Error here - we have already named this floor/stair
-                                    MsgBox("A Lift has been named with the same name as another Lift, Stair or Floor.  This is not permitted: " & vbCr & temp(1), MsgBoxStyle.Critical)
+                                    MsgBox("A Lift has been named with the same name as another Lift, Stair or Floor.  This is not permitted: " & vbCr & Pair(1), MsgBoxStyle.Critical)
                                     Return (False)
                                 Else
                                     'Let's add it to the list
-                                    AvailableFloorsAndStairsAndRampsAndExits.Add(temp(1))
+                                    AvailableFloorsAndStairsAndRampsAndExits.Add(Pair(1))
                                 End If
 
                             Case Else
                                 If ChkErrors = True Then
-                                    MsgBox("An unrecognised input was found please correct:" & vbCr & temp(0), MsgBoxStyle.Critical)
+                                    MsgBox("An unrecognised input was found please correct:" & vbCr & Pair(0), MsgBoxStyle.Critical)
                                 End If
                                 Return (False)
                         End Select

@@ -219,31 +219,31 @@ ex:
                     ' upper-cased to keep that form.
                     If E.ZoneName = UCase(S.Name) Then
 
-                        Dim Items As New List(Of Items)
+                        Dim Candidates As New List(Of LandingDistance)
 
                         For cnt As Integer = start To ending Step stp
-                            Dim tmp As Items
+                            Dim Candidate As LandingDistance
                             ' Landing cnt sits at the stair base plus (cnt - 1) times the landing
                             ' height just set on this stair's zones. Example: height 9, 3 landings
                             ' gives 3 m steps at +0, +3 and +6, so a zone at +5 goes to landing
                             ' 03.
-                            tmp.distance = Math.Abs(Z.Position.Z - (S.Position.Z + ((cnt - 1) * TempA.AllZones(UBound(TempA.AllZones)).Height)))
-                            tmp.Value = cnt
-                            Items.Add(tmp)
+                            Candidate.distance = Math.Abs(Z.Position.Z - (S.Position.Z + ((cnt - 1) * TempA.AllZones(UBound(TempA.AllZones)).Height)))
+                            Candidate.Landing = cnt
+                            Candidates.Add(Candidate)
                         Next
 
-                        Items.Sort(AddressOf CompareDistance)
+                        Candidates.Sort(AddressOf CompareDistance)
 
                         ' With fewer than one landing no target exists, and the exit stays
                         ' pointing at the stair name.
-                        If Items.Count = 0 Then Exit For
+                        If Candidates.Count = 0 Then Exit For
 
                         Dim Ed2 As New Exits.ExitData
 
                         Ed2.Offset = -1
                         Ed2.Direction = Exits.ExitData.OutsideDirection.Automatic
                         Ed2.ExitName = E.ExitName
-                        Ed2.ZoneName = UCase(S.Name & "_" & Format(Items.Item(0).Value, "00"))
+                        Ed2.ZoneName = UCase(S.Name & "_" & Format(Candidates.Item(0).Landing, "00"))
 
                         Z.ExitTo_.Remove(E)
 

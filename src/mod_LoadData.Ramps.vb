@@ -24,31 +24,31 @@ Partial Module mod_LoadData
                     Line = Mid(Line, InStr(Line, "<") + 1, InStr(Line, ">") - InStr(Line, "<") - 1)
 
                     'Get the first string
-                    Dim N = Split(Line, ",")
+                    Dim Fields = Split(Line, ",")
 
-                    Dim LineType = Split(Trim(N(0)), "=")
+                    Dim LineType = Split(Trim(Fields(0)), "=")
 
                     ' The load stops here only when ChkErrors is set.
                     If Trim(LineType(0)) <> "TYPE" Then
-                        If ChkErrors Then MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & N(0), MsgBoxStyle.Critical) : Return False
+                        If ChkErrors Then MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & Fields(0), MsgBoxStyle.Critical) : Return False
                     End If
 
-                    For Each Chr As Object In N
+                    For Each Pair As Object In Fields
 
                         'find the equals.
-                        Chr = Split(Chr, "=")
+                        Pair = Split(Pair, "=")
                         ' A field without "=" stops the load even when ChkErrors is off.
-                        If UBound(Chr) < 1 Then
-                            If ChkErrors Then MsgBox("An unrecognised input was found please correct:" & vbCr & Chr(0), MsgBoxStyle.Critical)
+                        If UBound(Pair) < 1 Then
+                            If ChkErrors Then MsgBox("An unrecognised input was found please correct:" & vbCr & Pair(0), MsgBoxStyle.Critical)
                             Return False
                         End If
 
-                        Chr(0) = Trim(Chr(0))
-                        Chr(1) = Trim(Chr(1))
+                        Pair(0) = Trim(Pair(0))
+                        Pair(1) = Trim(Pair(1))
 
-                        Select Case Chr(0)
+                        Select Case Pair(0)
                             Case "TYPE"
-                                Select Case Chr(1)
+                                Select Case Pair(1)
                                     Case "RAMP"
                                         'We've encountered a new ramp. This is super simple as all of the other details can be added to the class
                                         ReDim Preserve TempA.AllRamps(UBound(TempA.AllRamps) + 1)
@@ -66,45 +66,45 @@ Partial Module mod_LoadData
                             Case "LENGTH", "L"
                                 ' A value that is not a number throws, and the Catch below reports
                                 ' it.
-                                TempA.AllRamps(UBound(TempA.AllRamps)).Length = CSng(Chr(1))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).Length = CSng(Pair(1))
                             Case "WIDTH", "W"
-                                TempA.AllRamps(UBound(TempA.AllRamps)).Width = CSng(Chr(1))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).Width = CSng(Pair(1))
                             Case "HEIGHT", "H"
-                                TempA.AllRamps(UBound(TempA.AllRamps)).Height = CSng(Chr(1))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).Height = CSng(Pair(1))
                             Case "TREADWIDTH", "T"
-                                TempA.AllRamps(UBound(TempA.AllRamps)).TreadWidth = CSng(Chr(1))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).TreadWidth = CSng(Pair(1))
                             Case "SPINVERT", "SV"
-                                TempA.AllRamps(UBound(TempA.AllRamps)).SpinVert = CSng(Chr(1))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).SpinVert = CSng(Pair(1))
                             Case "LOOPS"
-                                TempA.AllRamps(UBound(TempA.AllRamps)).Loops = CSng(Chr(1))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).Loops = CSng(Pair(1))
                             Case "SPINHORZ", "SH"
-                                TempA.AllRamps(UBound(TempA.AllRamps)).SpinHorz = CSng(Chr(1))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).SpinHorz = CSng(Pair(1))
                             Case "SPEED"
-                                TempA.AllRamps(UBound(TempA.AllRamps)).RampSpeed = CSng(Chr(1))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).RampSpeed = CSng(Pair(1))
                             Case "ORIGIN", "O"
                                 ' Expects "X:Y:Z", e.g. "1.5:0:3". Fewer than three parts throws.
-                                Dim N1 = Split(Chr(1), ":")
-                                TempA.AllRamps(UBound(TempA.AllRamps)).Position.X = CSng(N1(0))
-                                TempA.AllRamps(UBound(TempA.AllRamps)).Position.Y = CSng(N1(1))
-                                TempA.AllRamps(UBound(TempA.AllRamps)).Position.Z = CSng(N1(2))
+                                Dim Parts = Split(Pair(1), ":")
+                                TempA.AllRamps(UBound(TempA.AllRamps)).Position.X = CSng(Parts(0))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).Position.Y = CSng(Parts(1))
+                                TempA.AllRamps(UBound(TempA.AllRamps)).Position.Z = CSng(Parts(2))
                             Case "EXIT", "E"
                                 ' Expects "NAME(detail):ZONE". "D1(N2.5):FLOOR1" gives exit D1,
                                 ' zone FLOOR1, direction North and offset 2.5.
-                                Dim N1 = Split(Chr(1), ":")
+                                Dim Parts = Split(Pair(1), ":")
                                 Dim Edata As New Exits.ExitData
-                                N1(0) = Trim(N1(0))
-                                N1(1) = Trim(N1(1))
+                                Parts(0) = Trim(Parts(0))
+                                Parts(1) = Trim(Parts(1))
                                 Edata.Direction = Exits.ExitData.OutsideDirection.Automatic
                                 ' Without brackets the offset stays -1 and the direction stays
                                 ' Automatic.
                                 Edata.Offset = -1
-                                ' Line now holds the bracket text. The fields are already in N, so
+                                ' Line now holds the bracket text. The fields are already in Fields, so
                                 ' later fields are not affected.
                                 Line = ""
-                                If InStr(N1(0), "(") < InStr(N1(0), ")") And InStr(N1(0), "(") <> 0 Then
-                                    Line = Left(N1(0), InStrRev(N1(0), ")") - 1)
+                                If InStr(Parts(0), "(") < InStr(Parts(0), ")") And InStr(Parts(0), "(") <> 0 Then
+                                    Line = Left(Parts(0), InStrRev(Parts(0), ")") - 1)
                                     Line = Right(Line, Line.Length - Line.IndexOf("(") - 1)
-                                    N1(0) = Trim(Replace(N1(0), "(" & Line & ")", ""))
+                                    Parts(0) = Trim(Replace(Parts(0), "(" & Line & ")", ""))
                                     Line = Trim(Line)
                                     If IsNumeric(Line) Then
                                         Edata.Offset = CSng(Line)
@@ -126,21 +126,21 @@ Partial Module mod_LoadData
 GotDir:
                                         ' Keeps digits and dots, e.g. "N2.5" gives "2.5". With
                                         ' none, the offset is 0.
-                                        Dim S As String = ""
+                                        Dim Digits As String = ""
                                         For i As Integer = 0 To Line.Length - 1
                                             If Char.IsNumber(Line(i)) Or Line(i).ToString = "." Then
-                                                S = S & Line(i)
+                                                Digits = Digits & Line(i)
                                             End If
                                         Next
-                                        If IsNumeric(S) Then
-                                            Edata.Offset = CSng(S)
+                                        If IsNumeric(Digits) Then
+                                            Edata.Offset = CSng(Digits)
                                         Else
                                             Edata.Offset = 0
                                         End If
                                     End If
                                 End If
-                                Edata.ExitName = N1(0)
-                                Edata.ZoneName = N1(1)
+                                Edata.ExitName = Parts(0)
+                                Edata.ZoneName = Parts(1)
                                 ' ExitTo_ keeps one entry, so a later EXIT replaces it.
                                 ' MyExits_Ref gets every one.
                                 If TempA.AllRamps(UBound(TempA.AllRamps)).ExitTo_.Count = 0 Then
@@ -149,33 +149,33 @@ GotDir:
                                     TempA.AllRamps(UBound(TempA.AllRamps)).ExitTo_(0) = Edata
                                 End If
                                 If Line = "" Then
-                                    TempA.AllRamps(UBound(TempA.AllRamps)).MyExits_Ref.Add(N1(0) & ":" & N1(1))
+                                    TempA.AllRamps(UBound(TempA.AllRamps)).MyExits_Ref.Add(Parts(0) & ":" & Parts(1))
                                 Else
-                                    TempA.AllRamps(UBound(TempA.AllRamps)).MyExits_Ref.Add(N1(0) & "(" & Line & ")" & ":" & N1(1))
+                                    TempA.AllRamps(UBound(TempA.AllRamps)).MyExits_Ref.Add(Parts(0) & "(" & Line & ")" & ":" & Parts(1))
                                 End If
                             ' Accepted and ignored.
                             Case "EXITTO"
 
                             Case "NAME", "N"
-                                If Len(Chr(1)) > 0 Then
+                                If Len(Pair(1)) > 0 Then
                                     ' "RAMPA" becomes "Rampa". The check below uses the upper-case
                                     ' text, so names that differ only in case count as duplicates.
-                                    TempA.AllRamps(UBound(TempA.AllRamps)).Name = UCase(Left(Chr(1), 1)) & LCase(Right(Chr(1), Len(Chr(1)) - 1))
+                                    TempA.AllRamps(UBound(TempA.AllRamps)).Name = UCase(Left(Pair(1), 1)) & LCase(Right(Pair(1), Len(Pair(1)) - 1))
                                 Else
-                                    If ChkErrors Then MsgBox("A Stair must have a name:" & vbCr & Chr(1), MsgBoxStyle.Critical) : Return False
+                                    If ChkErrors Then MsgBox("A Stair must have a name:" & vbCr & Pair(1), MsgBoxStyle.Critical) : Return False
                                     TempA.AllRamps(UBound(TempA.AllRamps)).Name = ""
                                 End If
                                 ' One list holds floor, stair, ramp and exit names. A clash stops
                                 ' the load even when ChkErrors is off.
-                                If AvailableFloorsAndStairsAndRampsAndExits.Contains(Chr(1)) Then
-                                    MsgBox("A Stair has been named with the same name as another stair or floor.  This is not permitted: " & vbCr & Chr(1), MsgBoxStyle.Critical) : Return False
+                                If AvailableFloorsAndStairsAndRampsAndExits.Contains(Pair(1)) Then
+                                    MsgBox("A Stair has been named with the same name as another stair or floor.  This is not permitted: " & vbCr & Pair(1), MsgBoxStyle.Critical) : Return False
                                 End If
 
-                                AvailableFloorsAndStairsAndRampsAndExits.Add(Chr(1))
+                                AvailableFloorsAndStairsAndRampsAndExits.Add(Pair(1))
 
 
                             Case Else
-                                If ChkErrors Then MsgBox("An unrecognised input was found please correct:" & vbCr & Chr(0), MsgBoxStyle.Critical)
+                                If ChkErrors Then MsgBox("An unrecognised input was found please correct:" & vbCr & Pair(0), MsgBoxStyle.Critical)
                                 Return False
 
                         End Select

@@ -20,7 +20,7 @@ Partial Module mod_LoadData
                     item = Split(Trim(Items(0)), "=")
                     If Not Trim(item(0)) = "TYPE" Then
                         If ChkErrors Then
-                            MsgBox("The first variable (only) should be declared as 'Type' :" & Chr(13) & Items(0), MsgBoxStyle.Critical)
+                            MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & Items(0), MsgBoxStyle.Critical)
                             Return False
                         End If
                     End If
@@ -29,7 +29,7 @@ Partial Module mod_LoadData
                         item = Split(item, "=")
                         If UBound(item) < 1 Then
                             If ChkErrors Then
-                                MsgBox("An unrecognised input was found please correct:" & Chr(13) & item(0), MsgBoxStyle.Critical)
+                                MsgBox("An unrecognised input was found please correct:" & vbCr & item(0), MsgBoxStyle.Critical)
                             End If
                             Return False
                         End If
@@ -96,13 +96,13 @@ Partial Module mod_LoadData
                                         .AllVents(UBound(.AllVents)).Name = UCase(Left(item(1), 1)) & LCase(Right(item(1), Len(item(1)) - 1))
                                     Else
                                         If ChkErrors Then
-                                            MsgBox("A Vent must have a name:" & Chr(13) & item(1), MsgBoxStyle.Critical)
+                                            MsgBox("A Vent must have a name:" & vbCr & item(1), MsgBoxStyle.Critical)
                                         End If
                                         Return False
                                     End If
                                     If AvailableVents.Contains(item(1)) Then
                                         If ChkErrors Then
-                                            MsgBox("A Vent has been named with the same name as another Vent.  This is not permitted: " & Chr(13) & item(1), MsgBoxStyle.Critical)
+                                            MsgBox("A Vent has been named with the same name as another Vent.  This is not permitted: " & vbCr & item(1), MsgBoxStyle.Critical)
                                         End If
                                         Return False
                                     Else
@@ -110,7 +110,7 @@ Partial Module mod_LoadData
                                     End If
                                 Case Else
                                     If ChkErrors Then
-                                        MsgBox("An unrecognised input was found please correct:" & Chr(13) & item(0), MsgBoxStyle.Critical)
+                                        MsgBox("An unrecognised input was found please correct:" & vbCr & item(0), MsgBoxStyle.Critical)
                                     End If
                                     Return False
                             End Select
@@ -146,7 +146,7 @@ Partial Module mod_LoadData
     ''' </summary>
     Private Function LoadStairs(ByVal Lines() As String, ByVal ChkErrors As Boolean, ByRef Cp As Integer, ByRef TempA As TTAMAnalysis) As Boolean
 
-        Dim rawdata, temp, datum, rawExitData As Object
+        Dim rawdata, Pair, datum, rawExitData As Object
         Dim newExit As Exits.ExitData
         Dim aVent As Vents
 
@@ -157,26 +157,26 @@ Partial Module mod_LoadData
 
                     line = Mid(line, InStr(line, "<") + 1, (InStr(line, ">") - InStr(line, "<")) - 1)
                     rawdata = Split(line, ",")
-                    temp = Split(Trim(rawdata(0)), "=")
-                    If Trim(temp(0)) <> "TYPE" Then
+                    Pair = Split(Trim(rawdata(0)), "=")
+                    If Trim(Pair(0)) <> "TYPE" Then
                         If ChkErrors = True Then
                             MsgBox("The first variable (only) should be declared as 'Type' :" & vbCr & rawdata(0), MsgBoxStyle.Critical)
                             Return (False)
                         End If
                     End If
-                    For Each temp In rawdata
-                        temp = Split(temp, "=")
-                        If UBound(temp) < 1 Then
+                    For Each Pair In rawdata
+                        Pair = Split(Pair, "=")
+                        If UBound(Pair) < 1 Then
                             If ChkErrors = True Then
-                                MsgBox("An unrecognised input was found please correct:" & vbCr & temp(0), MsgBoxStyle.Critical)
+                                MsgBox("An unrecognised input was found please correct:" & vbCr & Pair(0), MsgBoxStyle.Critical)
                             End If
                             Return (False)
                         End If
-                        temp(0) = Trim(temp(0))
-                        temp(1) = Trim(temp(1))
-                        Select Case temp(0)
+                        Pair(0) = Trim(Pair(0))
+                        Pair(1) = Trim(Pair(1))
+                        Select Case Pair(0)
                             Case "TYPE"
-                                Select Case temp(1)
+                                Select Case Pair(1)
                                     Case "STAIR"
                                         ReDim Preserve TempA.AllStairs(UBound(TempA.AllStairs) + 1)
                                         TempA.AllStairs(UBound(TempA.AllStairs)) = New Zones(Options, True, False)
@@ -189,19 +189,19 @@ Partial Module mod_LoadData
                                 End Select
 
                             Case "LENGTH", "L"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).Length = temp(1)
+                                TempA.AllStairs(UBound(TempA.AllStairs)).Length = Pair(1)
                             Case "WIDTH", "W"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).Width = temp(1)
+                                TempA.AllStairs(UBound(TempA.AllStairs)).Width = Pair(1)
                             Case "HEIGHT", "H"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).Height = temp(1)
+                                TempA.AllStairs(UBound(TempA.AllStairs)).Height = Pair(1)
                             Case "TREADWIDTH", "T"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).TreadWidth = temp(1)
+                                TempA.AllStairs(UBound(TempA.AllStairs)).TreadWidth = Pair(1)
                             Case "FLOORS", "F"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).Landings = temp(1)
+                                TempA.AllStairs(UBound(TempA.AllStairs)).Landings = Pair(1)
                             Case "DIRECTION"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).DirectionDown = (temp(1) = "DOWN")
+                                TempA.AllStairs(UBound(TempA.AllStairs)).DirectionDown = (Pair(1) = "DOWN")
                             Case "EXITTOSTAIR"
-                                Select Case temp(1)
+                                Select Case Pair(1)
                                     Case "TOP"
                                         TempA.AllStairs(UBound(TempA.AllStairs)).ExitToStairLiftDirection = Zones.Direction.North
                                     Case "BOTTOM"
@@ -212,7 +212,7 @@ Partial Module mod_LoadData
                                         TempA.AllStairs(UBound(TempA.AllStairs)).ExitToStairLiftDirection = Zones.Direction.East
                                 End Select
                             Case "ORIGIN", "O"
-                                datum = Split(temp(1), ":")
+                                datum = Split(Pair(1), ":")
                                 If Options.General.SnapToGrid = True Then
                                     datum(0) = Fix(datum(0))
                                     datum(1) = Fix(datum(1))
@@ -224,7 +224,7 @@ Partial Module mod_LoadData
 
                             Case "EXIT", "E"
                                 ' Name(spec):Zone, read as the floor and lift exits are.
-                                rawExitData = Split(temp(1), ":")
+                                rawExitData = Split(Pair(1), ":")
                                 newExit = New Exits.ExitData
                                 rawExitData(0) = Trim(rawExitData(0))
                                 rawExitData(1) = Trim(rawExitData(1))
@@ -232,48 +232,48 @@ Partial Module mod_LoadData
                                 newExit.ExitName = rawExitData(0)
                                 newExit.ZoneName = rawExitData(1)
                                 TempA.AllStairs(UBound(TempA.AllStairs)).ExitTo_.Add(newExit)
-                                TempA.AllStairs(UBound(TempA.AllStairs)).MyExits_Ref.Add(Trim(temp(1)))
+                                TempA.AllStairs(UBound(TempA.AllStairs)).MyExits_Ref.Add(Trim(Pair(1)))
 
                             Case "VENT", "V"
-                                datum = Split(temp(1), ":")
+                                datum = Split(Pair(1), ":")
                                 aVent = New Vents(Options, True)
                                 datum(0) = Trim(datum(0))
                                 aVent.myLandE.Direction = ReadLocationSpec(datum(0), aVent.myLandE.Offset)
                                 aVent.myLandE.VentName = datum(0)
                                 aVent.myLandE.ZoneToVentName = datum(1)
                                 TempA.AllStairs(UBound(TempA.AllStairs)).MyVents.Add(aVent)
-                                TempA.AllStairs(UBound(TempA.AllStairs)).MyVents_Ref.Add(Trim(temp(1)))
+                                TempA.AllStairs(UBound(TempA.AllStairs)).MyVents_Ref.Add(Trim(Pair(1)))
 
                             Case "POPULATION", "P"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).InitialPopulation = temp(1)
+                                TempA.AllStairs(UBound(TempA.AllStairs)).InitialPopulation = Pair(1)
                             Case "DENSITY", "DEN"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).Density = temp(1)
+                                TempA.AllStairs(UBound(TempA.AllStairs)).Density = Pair(1)
                             Case "PREMOVEMENTTIME", "PRE"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).t_preDist = temp(1)
+                                TempA.AllStairs(UBound(TempA.AllStairs)).t_preDist = Pair(1)
                             Case "WALKINGSPEED"
-                                TempA.AllStairs(UBound(TempA.AllStairs)).WalkingSpeedDist = temp(1)
+                                TempA.AllStairs(UBound(TempA.AllStairs)).WalkingSpeedDist = Pair(1)
 
                             Case "NAME", "N"
-                                If Len(temp(1)) > 0 Then
-                                    TempA.AllStairs(UBound(TempA.AllStairs)).Name = UCase(Left$(temp(1), 1)) & LCase(Right$(temp(1), Len(temp(1)) - 1))
+                                If Len(Pair(1)) > 0 Then
+                                    TempA.AllStairs(UBound(TempA.AllStairs)).Name = UCase(Left$(Pair(1), 1)) & LCase(Right$(Pair(1), Len(Pair(1)) - 1))
                                 Else
                                     If ChkErrors = True Then
-                                        MsgBox("A Stair must have a name:" & vbCr & temp(1), MsgBoxStyle.Critical)
+                                        MsgBox("A Stair must have a name:" & vbCr & Pair(1), MsgBoxStyle.Critical)
                                         Return (False)
                                     Else
                                         TempA.AllStairs(UBound(TempA.AllStairs)).Name = ""
                                     End If
                                 End If
-                                If AvailableFloorsAndStairsAndRampsAndExits.Contains(temp(1)) Then
-                                    MsgBox("A Stair has been named with the same name as another stair or floor.  This is not permitted: " & vbCr & temp(1), MsgBoxStyle.Critical)
+                                If AvailableFloorsAndStairsAndRampsAndExits.Contains(Pair(1)) Then
+                                    MsgBox("A Stair has been named with the same name as another stair or floor.  This is not permitted: " & vbCr & Pair(1), MsgBoxStyle.Critical)
                                     Return (False)
                                 Else
-                                    AvailableFloorsAndStairsAndRampsAndExits.Add(temp(1))
+                                    AvailableFloorsAndStairsAndRampsAndExits.Add(Pair(1))
                                 End If
 
                             Case Else
                                 If ChkErrors = True Then
-                                    MsgBox("An unrecognised input was found please correct:" & vbCr & temp(0), MsgBoxStyle.Critical)
+                                    MsgBox("An unrecognised input was found please correct:" & vbCr & Pair(0), MsgBoxStyle.Critical)
                                 End If
                                 Return (False)
                         End Select

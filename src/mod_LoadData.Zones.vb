@@ -15,16 +15,16 @@ Partial Module mod_LoadData
     '''  </summary>
     Private Function LoadZones(ByVal Lines As String(), ByVal ChkErrors As Boolean, ByRef Cp As Integer, ByRef TempA As TTAMAnalysis) As Boolean
 
-        Dim Ests As String
+        Dim Line As String
         Dim Text, SplitText As Object
         Dim Coords As Object
-        Dim O As Areas
-        Dim J As Object
+        Dim Blockage As Areas
+        Dim BlockageParts As Object
         Dim F As HRRS.FireSetupData
         Dim H As Object
-        Dim K As Object
+        Dim VentParts As Object
         Dim VentEss As String
-        Dim D As Vents
+        Dim NewVent As Vents
         Dim VentDigits As String
         Dim VentChar, VentDigit As Integer
         Dim ExitParts As Object
@@ -37,23 +37,23 @@ Partial Module mod_LoadData
         Try
 
 
-            For Each Ests In Lines
+            For Each Line In Lines
 
                 ' Uppercasing the whole line makes keys and values case-insensitive, so every
                 ' name and reference below is stored in uppercase unless reformatted.
-                Ests = UCase(Ests)
+                Line = UCase(Line)
 
                 ' Only the text between the first "<" and the first ">" is read; lines without
                 ' that pair, or with ">" before "<", are skipped silently rather than failing.
-                If InStr(Ests, "<") < InStr(Ests, ">") And Not InStr(Ests, "<") = 0 Then
-                    Replace(Ests, " ", "")
-                    Ests = Mid(Ests, InStr(Ests, "<") + 1, InStr(Ests, ">") - InStr(Ests, "<") - 1)
+                If InStr(Line, "<") < InStr(Line, ">") And Not InStr(Line, "<") = 0 Then
+                    Replace(Line, " ", "")
+                    Line = Mid(Line, InStr(Line, "<") + 1, InStr(Line, ">") - InStr(Line, "<") - 1)
                 Else
                     Continue For
                 End If
 
                 'If chkerrors that one then chkerror that
-                Text = Split(Ests, ",")
+                Text = Split(Line, ",")
 
                 SplitText = Split(Trim(Text(0)), "=")
                 'SplitText are teh spilt of each item.  First one will have variable nam, the rest will have the itme.
@@ -146,24 +146,24 @@ Partial Module mod_LoadData
                             End With
                         Case "BLOCKAGE"
                             ' BLOCKAGE is read as Name(X:Y).
-                            J = Split(CStr(SplitText(1)), "(")
-                            O = New Areas
-                            O.Name = Trim(J(0))
-                            J(1) = Replace(J(1), ")", "") 'Get rid of the closing bracket :-)
-                            J = Split(J(1), ":") 'Split again and gather the origin
-                            O.Origin.X = J(0)
-                            O.Origin.Y = J(1)
+                            BlockageParts = Split(CStr(SplitText(1)), "(")
+                            Blockage = New Areas
+                            Blockage.Name = Trim(BlockageParts(0))
+                            BlockageParts(1) = Replace(BlockageParts(1), ")", "") 'Get rid of the closing bracket :-)
+                            BlockageParts = Split(BlockageParts(1), ":") 'Split again and gather the origin
+                            Blockage.Origin.X = BlockageParts(0)
+                            Blockage.Origin.Y = BlockageParts(1)
 
                             If Options.General.SnapToGrid Then
-                                O.Origin.X = Fix(O.Origin.X)
-                                O.Origin.Y = Fix(O.Origin.Y)
+                                Blockage.Origin.X = Fix(Blockage.Origin.X)
+                                Blockage.Origin.Y = Fix(Blockage.Origin.Y)
                             End If
 
 
-                            TempA.AllZones(UBound(TempA.AllZones)).MyBlockages.Add(O)
+                            TempA.AllZones(UBound(TempA.AllZones)).MyBlockages.Add(Blockage)
                             ' The reference is rebuilt from the snapped values, so it can
                             ' differ from the input text.
-                            TempA.AllZones(UBound(TempA.AllZones)).MyBlockages_Ref.Add(O.Name & "(" & O.Origin.X & ":" & O.Origin.Y & ")")
+                            TempA.AllZones(UBound(TempA.AllZones)).MyBlockages_Ref.Add(Blockage.Name & "(" & Blockage.Origin.X & ":" & Blockage.Origin.Y & ")")
                         Case "HRR", "Q"
                             TempA.AllZones(UBound(TempA.AllZones)).MyHRR_Ref = CStr(SplitText(1))
                             ' HRR accepts Name, Name(X:Y) or Name(RND); without a bracket the
@@ -197,29 +197,29 @@ Partial Module mod_LoadData
                             ' VENT is read as Name(bracket):ZoneTo, where the bracket holds
                             ' either a numeric offset or a direction letter with an optional
                             ' number.
-                            K = Split(CStr(SplitText(1)), ":")
+                            VentParts = Split(CStr(SplitText(1)), ":")
                             'Split again to get the height of the vents and entry for the vents..
                             'seperate the vent data
-                            D = New Vents(Options, True)
-                            D.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.Automatic
+                            NewVent = New Vents(Options, True)
+                            NewVent.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.Automatic
                             ' The offset stays -1 and the direction stays Automatic when no
                             ' bracket is given.
-                            D.myLandE.Offset = -1
+                            NewVent.myLandE.Offset = -1
                             VentEss = ""
 
                             'If contains a bracket, get rid of everything after the right bracket.
                             'Check the entry for left & right bracket and make sure that the relivant brackets exist for the specified type
-                            If InStr(K(0), "(") < InStr(K(0), ")") And Not InStr(K(0), "(") = 0 Then
+                            If InStr(VentParts(0), "(") < InStr(VentParts(0), ")") And Not InStr(VentParts(0), "(") = 0 Then
                                 ' This takes the text between the first "(" and the last ")";
                                 ' for example, "V1(N2.5)" gives "N2.5" and leaves the name
                                 ' "V1".
-                                VentEss = Left(K(0), InStrRev(K(0), ")") - 1)
+                                VentEss = Left(VentParts(0), InStrRev(VentParts(0), ")") - 1)
                                 VentEss = Right(VentEss, VentEss.Length - VentEss.IndexOf("(") - 1)
-                                K(0) = Trim(Replace(K(0), "(" & VentEss & ")", ""))
+                                VentParts(0) = Trim(Replace(VentParts(0), "(" & VentEss & ")", ""))
 
                                 VentEss = Trim(VentEss)
                                 If IsNumeric(VentEss) Then
-                                    D.myLandE.Offset = VentEss
+                                    NewVent.myLandE.Offset = VentEss
                                 Else
                                     ' Only the first letter decides the direction, and any
                                     ' letter other than N, E, S or W gives Automatic.
@@ -227,19 +227,19 @@ Partial Module mod_LoadData
                                         If Char.IsLetter(VentEss(VentChar)) Then
                                             Select Case UCase(VentEss(VentChar))
                                                 Case "N"
-                                                    D.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.North
+                                                    NewVent.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.North
                                                     Exit For
                                                 Case "E"
-                                                    D.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.East
+                                                    NewVent.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.East
                                                     Exit For
                                                 Case "S"
-                                                    D.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.South
+                                                    NewVent.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.South
                                                     Exit For
                                                 Case "W"
-                                                    D.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.West
+                                                    NewVent.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.West
                                                     Exit For
                                                 Case Else
-                                                    D.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.Automatic
+                                                    NewVent.myLandE.Direction = Vents.VentLocation_Data.OutsideDirection.Automatic
                                                     Exit For
                                             End Select
                                         End If
@@ -253,24 +253,24 @@ Partial Module mod_LoadData
                                         If Char.IsNumber(VentEss(VentDigit)) Or VentEss(VentDigit).ToString = "." Then VentDigits = VentDigits & VentEss(VentDigit)
                                     Next
                                     If IsNumeric(VentDigits) Then
-                                        D.myLandE.Offset = VentDigits
+                                        NewVent.myLandE.Offset = VentDigits
                                     Else
-                                        D.myLandE.Offset = 0
+                                        NewVent.myLandE.Offset = 0
                                     End If
                                 End If
                             End If
 
-                            D.myLandE.VentName = K(0)
-                            ' A vent without ":" has no K(1), which throws and is reported
+                            NewVent.myLandE.VentName = VentParts(0)
+                            ' A vent without ":" has no VentParts(1), which throws and is reported
                             ' through the Catch below.
-                            D.myLandE.ZoneToVentName = K(1)
-                            TempA.AllZones(UBound(TempA.AllZones)).MyVents.Add(D)
+                            NewVent.myLandE.ZoneToVentName = VentParts(1)
+                            TempA.AllZones(UBound(TempA.AllZones)).MyVents.Add(NewVent)
                             ' The stored reference puts the trimmed bracket text back in, so
                             ' it can differ in spacing from the input.
                             If VentEss = "" Then
-                                TempA.AllZones(UBound(TempA.AllZones)).MyVents_Ref.Add(K(0) & ":" & K(1))
+                                TempA.AllZones(UBound(TempA.AllZones)).MyVents_Ref.Add(VentParts(0) & ":" & VentParts(1))
                             Else
-                                TempA.AllZones(UBound(TempA.AllZones)).MyVents_Ref.Add(K(0) & "(" & VentEss & ")" & ":" & K(1))
+                                TempA.AllZones(UBound(TempA.AllZones)).MyVents_Ref.Add(VentParts(0) & "(" & VentEss & ")" & ":" & VentParts(1))
                             End If
 
                         Case "EXIT", "E"

@@ -14,15 +14,15 @@ Partial Module mod_LoadData
     Public TotalZones As Integer
     Public EditData_Main As frm_EditData
 
-    Public Function Load_Data(ByRef Options_ As TTAMdataCls_00.cls_Options, ByVal txtMain() As String, ByVal chkErrors As Boolean, i As Integer) As TTAMAnalysis
+    Public Function Load_Data(ByRef Options_ As TTAMdataCls_00.cls_Options, ByVal txtMain() As String, ByVal chkErrors As Boolean, Iteration As Integer) As TTAMAnalysis
         If txtMain Is Nothing Then Return Nothing
         Options = Options_
         Dim TempLoadData As New TTAMAnalysis(Options)
         TempLoadData.LoadedOK1 = True
         ' Each run gets its own repeatable stream, offset by 1000 per run: seed 5, run 2 gives
         ' 2005.
-        TempLoadData.TTAM_rnd = New BuildingQRARandom.SharpNeatLib.Maths.FastRandom(Options.Analysis.Seed + (i * 1000))
-        Dim ii As Long = 0
+        TempLoadData.TTAM_rnd = New BuildingQRARandom.SharpNeatLib.Maths.FastRandom(Options.Analysis.Seed + (Iteration * 1000))
+        Dim ItemCount As Long = 0
         ' These lists and the shared TTAMAnalysis members outlive a load, so they are cleared here
         ' or the previous run's people and names would carry over.
         AvailableFloorsAndStairsAndRampsAndExits.Clear()
@@ -37,36 +37,36 @@ Partial Module mod_LoadData
         ' Half the area of the person pool circle; radius 0.5 gives 0.5 * 0.785 = 0.39.
         TTAMAnalysis.PersonAreaDensity = 0.5F * (Math.PI * (Options.Egress.PersonPoolRadius ^ 2))
         ' Loaders run in this order, and the first failure skips the rest.
-        If LoadHRRS(txtMain, chkErrors, ii, TempLoadData) = False Then
+        If LoadHRRS(txtMain, chkErrors, ItemCount, TempLoadData) = False Then
             GoTo 1
         End If
-        If LoadVents(txtMain, chkErrors, ii, TempLoadData) = False Then
+        If LoadVents(txtMain, chkErrors, ItemCount, TempLoadData) = False Then
             GoTo 1
         End If
-        If LoadExits(txtMain, chkErrors, ii, TempLoadData) = False Then
+        If LoadExits(txtMain, chkErrors, ItemCount, TempLoadData) = False Then
             GoTo 1
         End If
-        If LoadAreas(txtMain, chkErrors, ii, TempLoadData) = False Then
+        If LoadAreas(txtMain, chkErrors, ItemCount, TempLoadData) = False Then
             GoTo 1
         End If
-        If LoadZones(txtMain, chkErrors, ii, TempLoadData) = False Then
+        If LoadZones(txtMain, chkErrors, ItemCount, TempLoadData) = False Then
             GoTo 1
         End If
         ' Added after the file's zones so those keep their indices.
         InitliseOutSideZone(TempLoadData)
-        If LoadRamps(txtMain, chkErrors, ii, TempLoadData) = False Then
+        If LoadRamps(txtMain, chkErrors, ItemCount, TempLoadData) = False Then
             GoTo 1
         End If
         GenerateRampZones(TempLoadData)
-        If LoadStairs(txtMain, chkErrors, ii, TempLoadData) = False Then
+        If LoadStairs(txtMain, chkErrors, ItemCount, TempLoadData) = False Then
             GoTo 1
         End If
         GenerateStairZones(TempLoadData)
-        If LoadLifts(txtMain, chkErrors, ii, TempLoadData) = False Then
+        If LoadLifts(txtMain, chkErrors, ItemCount, TempLoadData) = False Then
             GoTo 1
         End If
         GenerateLiftZones(TempLoadData)
-        If ii = 0 Then
+        If ItemCount = 0 Then
             TempLoadData.LoadedOK1 = False
             Return TempLoadData
         End If

@@ -83,7 +83,7 @@ Partial Friend Module mod_TTAMRun
                                     ByVal CancelRun As Boolean, _
                                     ByVal NotFullRender As Boolean, _
                                     ByVal ResetDistributions As Boolean, _
-                                    ByVal KeepZoneExitData As Boolean, ByVal aPopulationData As mod_TTAMRun.ReturnPopulation, ByVal Costs As TTAMAnalysis.TenabilityCosts, ByVal UpdateGraphics As Boolean, ByVal i As Integer)
+                                    ByVal KeepZoneExitData As Boolean, ByVal aPopulationData As mod_TTAMRun.ReturnPopulation, ByVal Costs As TTAMAnalysis.TenabilityCosts, ByVal UpdateGraphics As Boolean, ByVal Iteration As Integer)
 
         Dim ErrMsg As String
 
@@ -105,7 +105,7 @@ Partial Friend Module mod_TTAMRun
 
         If Not InputText Is Nothing Then
             TTAMTimer(2) = New TTAMTimers()
-            Dim TTAMdata As TTAMAnalysis = Load_Data(Options, InputText, False, i)
+            Dim TTAMdata As TTAMAnalysis = Load_Data(Options, InputText, False, Iteration)
             TTAMdata.Costs = Costs
             If Not TTAMdata.LoadedOK1 Then
                 ' Leaving early here or below keeps TTAMdata_Result and the Running and
@@ -187,15 +187,15 @@ Partial Friend Module mod_TTAMRun
         ' The generators are rebuilt from Options.Analysis.Seed, so equal seeds redraw equal
         ' distribution values on every run.
         Dim myrnd As New BuildingQRARandom.SharpNeatLib.Maths.FastRandom(Options.Analysis.Seed)
-        Dim FNum As Integer
+        Dim NameCharSum As Integer
         For Each dists As cls_Data.cls_Distribution_ In Options.Egress.Distributions
             For i = 0 To dists.Name.Length - 1
-                FNum += Asc(dists.Name(i))
+                NameCharSum += Asc(dists.Name(i))
             Next
-            ' FNum is not reset between distributions, so each seed adds the name character sums
+            ' NameCharSum is not reset between distributions, so each seed adds the name character sums
             ' of all earlier distributions too. For example, with seed 10, names "A" then "B" get
             ' seeds 75 and 141, so reordering or renaming one distribution changes those after it.
-            myrnd = New BuildingQRARandom.SharpNeatLib.Maths.FastRandom(Options.Analysis.Seed + FNum)
+            myrnd = New BuildingQRARandom.SharpNeatLib.Maths.FastRandom(Options.Analysis.Seed + NameCharSum)
             ' Iterations - 1 is passed as the upper index of the values drawn.
             dists.CalculateDistributionValues(Options.Analysis.Iterations - 1, myrnd, Options.Analysis.Monte)
         Next
@@ -283,7 +283,7 @@ Partial Friend Module mod_TTAMRun
             Next
 
             'STEP 6 SET WAYPOINTS ACROSS AND AROUND EACH EXIT
-            Dim SameWayBack As Exits.Waypoints = Nothing
+            Dim MatchingWaypoint As Exits.Waypoints = Nothing
             Dim AllWaypoints As New List(Of Exits.Waypoints)
             If Options.Egress.ReuseWaypointsFromOldRuns Then
                 ' This aliases OldWaypoints rather than copying it, so waypoints added in this run
@@ -295,14 +295,14 @@ Partial Friend Module mod_TTAMRun
                 For Each anExit In myZone.MyExits
 
                     If Options.Egress.ReuseWaypoints Then
-                        ' SameWayBack is only reassigned when ReuseWaypoints is on; the test below
+                        ' MatchingWaypoint is only reassigned when ReuseWaypoints is on; the test below
                         ' also requires it, so a stale match is never used.
-                        SameWayBack = SameWaypoints(AllWaypoints, myZone.MyArea, anExit)
+                        MatchingWaypoint = SameWaypoints(AllWaypoints, myZone.MyArea, anExit)
                     End If
 
                     'COPY EXISTING WAYPOINTS OF PREVIOUSLY CALCULATED AREA IF EXISTS
-                    If Not SameWayBack Is Nothing And myZone.Type = Zones.ZoneType.Floor And Options.Egress.ReuseWaypoints Then
-                        CopyWaypointData(myZone, anExit, SameWayBack, Options, TTAMdata)
+                    If Not MatchingWaypoint Is Nothing And myZone.Type = Zones.ZoneType.Floor And Options.Egress.ReuseWaypoints Then
+                        CopyWaypointData(myZone, anExit, MatchingWaypoint, Options, TTAMdata)
                     Else
                         '... calculate waypoints around the exit
                         anExit.SetExitWayPoints(myZone, TTAMdata)
@@ -565,8 +565,8 @@ loopexit:
                     Dim SameCell As ExitCell = aWaypoint.Cells(i, j)
                     If Not aZone.Cells(i, j) Is Nothing Then
                         .Cells(i, j).Direction = SameCell.Direction
-                        For Each aNewerCell In SameCell.ExitTowardsCells
-                            .Cells(i, j).ExitTowardsCells.Add(.Cells(aNewerCell.X_Int, aNewerCell.Y_Int))
+                        For Each aCachedTowardsCell In SameCell.ExitTowardsCells
+                            .Cells(i, j).ExitTowardsCells.Add(.Cells(aCachedTowardsCell.X_Int, aCachedTowardsCell.Y_Int))
                         Next
                         .Cells(i, j).Parent = SameCell.Parent
                         .Cells(i, j).Parent = SameCell.Parent
@@ -763,9 +763,9 @@ nextiteration:
 
     Private Sub CalcAvDirectionForPeople(ByVal t_max As Single, ByVal t_step As Single,
                                          ByVal Options As TTAMdataCls_00.cls_Options)
-        Dim PeopleCount As Integer
-        Dim Seconds As Integer = CInt(5 / Options.Analysis.TimeStepSmk)
-        Dim secRecord As Integer = CInt(1 / Options.Analysis.TimeStepSmk)
+        Dim SampleCount As Integer
+        Dim DirWindowSteps As Integer = CInt(5 / Options.Analysis.TimeStepSmk)
+        Dim PosWindowSteps As Integer = CInt(1 / Options.Analysis.TimeStepSmk)
         ' Every person's t array must hold at least t_max / t_step + 1 entries.
         For Each p In TTAMAnalysis.People
             For t As Integer = 0 To CInt(t_max / t_step)
@@ -774,45 +774,45 @@ nextiteration:
 
                 Dim AvX, AvY, AvZ As Single
                 AvX = 0 : AvY = 0 : AvZ = 0
-                Dim c As Boolean = False
+                Dim LeftFloorInWindow As Boolean = False
                 ' The window looks forward only, so each average reads samples that have not yet
                 ' been overwritten. The direction uses the next 5 s, and the position the next 1
                 ' s. For example, with TimeStepSmk 0.5, that is 10 and 2 steps, inclusive of t.
-                For i As Integer = t To Math.Min(t + Seconds, CInt(t_max / t_step))
+                For i As Integer = t To Math.Min(t + DirWindowSteps, CInt(t_max / t_step))
                     ' Any sample outside or off a floor within the window leaves the direction at
                     ' step t as recorded.
                     If p.t(i).Outside Or p.t(i).FloorType <> Zones.ZoneType.Floor Then
-                        c = True : Exit For
+                        LeftFloorInWindow = True : Exit For
                     End If
                     ' Summing sines and cosines averages angles on the circle. For example, 170°
                     ' and -170° average to 180°, not 0°.
                     sinTotal += Math.Sin(p.t(i).Direction)
                     cosTotal += Math.Cos(p.t(i).Direction)
                 Next
-                If c = False Then
+                If LeftFloorInWindow = False Then
                     'Don't average around the stair corners, it is wrong
                     p.t(t).Direction = Math.Atan2(sinTotal, cosTotal)
                 End If
 
                 'Don't average around the stair corners, it is wrong
-                c = False
-                PeopleCount = 0
+                LeftFloorInWindow = False
+                SampleCount = 0
                 ' The position average stops at the first sample outside or off a floor and
                 ' averages only the samples before it.
-                For i As Integer = t To Math.Min(t + secRecord, CInt(t_max / t_step))
+                For i As Integer = t To Math.Min(t + PosWindowSteps, CInt(t_max / t_step))
                     If p.t(i).Outside Or p.t(i).FloorType <> Zones.ZoneType.Floor Then
                         Exit For
                     End If
-                    PeopleCount += 1
+                    SampleCount += 1
                     AvX += p.t(i).Position.X
                     AvY += p.t(i).Position.Y
                     AvZ += p.t(i).Position.Z
                 Next
 
-                If PeopleCount > 0 Then
-                    p.t(t).Position.X = AvX / PeopleCount
-                    p.t(t).Position.Y = AvY / PeopleCount
-                    p.t(t).Position.Z = AvZ / PeopleCount
+                If SampleCount > 0 Then
+                    p.t(t).Position.X = AvX / SampleCount
+                    p.t(t).Position.Y = AvY / SampleCount
+                    p.t(t).Position.Z = AvZ / SampleCount
                 End If
             Next
         Next
@@ -820,14 +820,14 @@ nextiteration:
     Private Sub UpdateEgressTimeInterval(ByVal t As Integer, ByVal t_egressINT As Integer, ByVal TTAMdata As TTAMAnalysis)
 
         'Egress interval happens only every t_egressInt, (i.e. only calc on t = 1, t_int etc)  So update data in the intermittant steps
-        Dim TimeIncrease1 As Integer = t - t_egressINT 'previous step
-        Dim TimeIncrease2 As Integer = t  'current  step
+        Dim PrevStep As Integer = t - t_egressINT 'previous step
+        Dim CurrStep As Integer = t  'current  step
 
         For Each p1 In TTAMAnalysis.People
             ' Positions are interpolated only when the person is on a floor at both steps.
             ' Otherwise they snap to the step t position, so no point is drawn sliding between
             ' zones.
-            If p1.t(TimeIncrease1).ZoneType = Zones.ZoneType.Floor And p1.t(TimeIncrease2).ZoneType = Zones.ZoneType.Floor Then
+            If p1.t(PrevStep).ZoneType = Zones.ZoneType.Floor And p1.t(CurrStep).ZoneType = Zones.ZoneType.Floor Then
 
                 'FOR EACH PERSON - ADD INTERMITANT POINTS
                 For t_e As Integer = 1 To t_egressINT - 1
@@ -835,15 +835,15 @@ nextiteration:
                         ' This is linear interpolation across the egress interval. For example,
                         ' with t_egressINT 5 and t = 10, slots 6 to 9 get fractions 0.2 to 0.8, so
                         ' position 8 = P5 + (P10 - P5) × 0.6.
-                        .t(TimeIncrease1 + t_e).Direction = p1.t(TimeIncrease1).Direction + (p1.t(TimeIncrease2).Direction - p1.t(TimeIncrease1).Direction) * (t_e / t_egressINT)
-                        .t(TimeIncrease1 + t_e).Hazard.CO_FED = p1.t(TimeIncrease1).Hazard.CO_FED + (p1.t(TimeIncrease2).Hazard.CO_FED - p1.t(TimeIncrease1).Hazard.CO_FED) * (t_e / t_egressINT)
-                        .t(TimeIncrease1 + t_e).Hazard.Rad = p1.t(TimeIncrease1).Hazard.Rad + (p1.t(TimeIncrease2).Hazard.Rad - p1.t(TimeIncrease1).Hazard.Rad) * (t_e / t_egressINT)
+                        .t(PrevStep + t_e).Direction = p1.t(PrevStep).Direction + (p1.t(CurrStep).Direction - p1.t(PrevStep).Direction) * (t_e / t_egressINT)
+                        .t(PrevStep + t_e).Hazard.CO_FED = p1.t(PrevStep).Hazard.CO_FED + (p1.t(CurrStep).Hazard.CO_FED - p1.t(PrevStep).Hazard.CO_FED) * (t_e / t_egressINT)
+                        .t(PrevStep + t_e).Hazard.Rad = p1.t(PrevStep).Hazard.Rad + (p1.t(CurrStep).Hazard.Rad - p1.t(PrevStep).Hazard.Rad) * (t_e / t_egressINT)
                         ' The incapacitated state is not interpolated. Every intermediate slot
                         ' takes the value at step t.
-                        .t(TimeIncrease1 + t_e).Incapcitated = p1.t(TimeIncrease2).Incapcitated
-                        .t(TimeIncrease1 + t_e).Position.X = p1.t(TimeIncrease1).Position.X + (p1.t(TimeIncrease2).Position.X - p1.t(TimeIncrease1).Position.X) * (t_e / t_egressINT)
-                        .t(TimeIncrease1 + t_e).Position.Y = p1.t(TimeIncrease1).Position.Y + (p1.t(TimeIncrease2).Position.Y - p1.t(TimeIncrease1).Position.Y) * (t_e / t_egressINT)
-                        .t(TimeIncrease1 + t_e).Position.Z = p1.t(TimeIncrease1).Position.Z + (p1.t(TimeIncrease2).Position.Z - p1.t(TimeIncrease1).Position.Z) * (t_e / t_egressINT)
+                        .t(PrevStep + t_e).Incapcitated = p1.t(CurrStep).Incapcitated
+                        .t(PrevStep + t_e).Position.X = p1.t(PrevStep).Position.X + (p1.t(CurrStep).Position.X - p1.t(PrevStep).Position.X) * (t_e / t_egressINT)
+                        .t(PrevStep + t_e).Position.Y = p1.t(PrevStep).Position.Y + (p1.t(CurrStep).Position.Y - p1.t(PrevStep).Position.Y) * (t_e / t_egressINT)
+                        .t(PrevStep + t_e).Position.Z = p1.t(PrevStep).Position.Z + (p1.t(CurrStep).Position.Z - p1.t(PrevStep).Position.Z) * (t_e / t_egressINT)
                     End With
                 Next
                 ' This pre-fills slot t + t_egressINT - 1 with the step t values. The next egress
@@ -854,13 +854,13 @@ nextiteration:
                 'FOR EACH PERSON - ADD INTERMITANT POINTS
                 For t_e As Integer = 1 To t_egressINT - 1
                     With p1
-                        .t(TimeIncrease1 + t_e).Direction = p1.t(TimeIncrease1).Direction + (p1.t(TimeIncrease2).Direction - p1.t(TimeIncrease1).Direction) * (t_e / t_egressINT)
-                        .t(TimeIncrease1 + t_e).Hazard.CO_FED = p1.t(TimeIncrease1).Hazard.CO_FED + (p1.t(TimeIncrease2).Hazard.CO_FED - p1.t(TimeIncrease1).Hazard.CO_FED) * (t_e / t_egressINT)
-                        .t(TimeIncrease1 + t_e).Hazard.Rad = p1.t(TimeIncrease1).Hazard.Rad + (p1.t(TimeIncrease2).Hazard.Rad - p1.t(TimeIncrease1).Hazard.Rad) * (t_e / t_egressINT)
-                        .t(TimeIncrease1 + t_e).Incapcitated = p1.t(TimeIncrease2).Incapcitated
-                        .t(TimeIncrease1 + t_e).Position.X = p1.t(TimeIncrease2).Position.X
-                        .t(TimeIncrease1 + t_e).Position.Y = p1.t(TimeIncrease2).Position.Y
-                        .t(TimeIncrease1 + t_e).Position.Z = p1.t(TimeIncrease2).Position.Z
+                        .t(PrevStep + t_e).Direction = p1.t(PrevStep).Direction + (p1.t(CurrStep).Direction - p1.t(PrevStep).Direction) * (t_e / t_egressINT)
+                        .t(PrevStep + t_e).Hazard.CO_FED = p1.t(PrevStep).Hazard.CO_FED + (p1.t(CurrStep).Hazard.CO_FED - p1.t(PrevStep).Hazard.CO_FED) * (t_e / t_egressINT)
+                        .t(PrevStep + t_e).Hazard.Rad = p1.t(PrevStep).Hazard.Rad + (p1.t(CurrStep).Hazard.Rad - p1.t(PrevStep).Hazard.Rad) * (t_e / t_egressINT)
+                        .t(PrevStep + t_e).Incapcitated = p1.t(CurrStep).Incapcitated
+                        .t(PrevStep + t_e).Position.X = p1.t(CurrStep).Position.X
+                        .t(PrevStep + t_e).Position.Y = p1.t(CurrStep).Position.Y
+                        .t(PrevStep + t_e).Position.Z = p1.t(CurrStep).Position.Z
                     End With
                 Next
                 If t + t_egressINT - 1 < UBound(p1.t) Then p1.t(t + t_egressINT - 1) = p1.t(t) 'The last 'intermittant' point at the end of the array - if the point doesn't already exists
@@ -871,10 +871,10 @@ nextiteration:
             With z
                 'FOR EACH ZONE - ADD INTERMITANT POINTS
                 For t_e As Integer = 1 To t_egressINT - 1
-                    .DeltaD(TimeIncrease1 + t_e) = .DeltaD(TimeIncrease1) + (.DeltaD(TimeIncrease2) - .DeltaD(TimeIncrease1)) * (t_e / t_egressINT)
-                    .DeltaP(TimeIncrease1 + t_e) = .DeltaP(TimeIncrease1) + (.DeltaP(TimeIncrease2) - .DeltaP(TimeIncrease1)) * (t_e / t_egressINT)
-                    .DeltaQueuing(TimeIncrease1 + t_e) = .DeltaQueuing(TimeIncrease1) + (.DeltaQueuing(TimeIncrease2) - .DeltaQueuing(TimeIncrease1)) * (t_e / t_egressINT)
-                    .Pop_t(TimeIncrease1 + t_e) = .Pop_t(TimeIncrease2)
+                    .DeltaD(PrevStep + t_e) = .DeltaD(PrevStep) + (.DeltaD(CurrStep) - .DeltaD(PrevStep)) * (t_e / t_egressINT)
+                    .DeltaP(PrevStep + t_e) = .DeltaP(PrevStep) + (.DeltaP(CurrStep) - .DeltaP(PrevStep)) * (t_e / t_egressINT)
+                    .DeltaQueuing(PrevStep + t_e) = .DeltaQueuing(PrevStep) + (.DeltaQueuing(CurrStep) - .DeltaQueuing(PrevStep)) * (t_e / t_egressINT)
+                    .Pop_t(PrevStep + t_e) = .Pop_t(CurrStep)
                 Next
 
                 ' The "<> t" test skips the copy when t_egressINT is 1, where that slot is step t
@@ -1006,7 +1006,7 @@ nextiteration:
                         Dim sin_Total As Single = 0
                         Dim cos_Total As Single = 0
                         Dim TotalDistancee As Single = 0
-                        Dim TotalDirection As Integer = 0
+                        Dim TotalExitChoice As Integer = 0
                         Dim TotalSpeed As Single = 0
                         For Each p As Person In aCell.People
                             TotalSpeed += p.Egress.TravelSpeed
@@ -1014,7 +1014,7 @@ nextiteration:
                             cos_Total += Math.Cos(p.Egress.CurrentExitCell.Direction)
                             If Not p.Egress.ExitTowards Is Nothing Then
                                 TotalDistancee += p.Egress.TD
-                                TotalDirection += p.Egress.ExitTypeInt
+                                TotalExitChoice += p.Egress.ExitTypeInt
 
                             End If
                         Next
@@ -1025,7 +1025,7 @@ nextiteration:
                             ' The sums only include people with an ExitTowards but are divided by
                             ' everyone in the cell, so people without an exit count as 0.
                             aCell.AverageTD = TotalDistancee / aCell.People.Count
-                            aCell.AverageExitChoice = TotalDirection / aCell.People.Count
+                            aCell.AverageExitChoice = TotalExitChoice / aCell.People.Count
                         Else
                             aCell.AverageDirection = -100
                             aCell.AverageSpeed = 100
@@ -1033,7 +1033,7 @@ nextiteration:
                             aCell.AverageExitChoice = 0
                         End If
 
-                        Dim AdjustCells As Single = 1
+                        Dim CountedCells As Single = 1
                         Dim Density As Single = aCell.People.Count
                         ' Density is averaged over this cell and its occupied neighbours only;
                         ' empty neighbours do not dilute it. For example, 3 people here,
@@ -1041,12 +1041,12 @@ nextiteration:
                         ' 2.
                         For Each AdjCell In aCell.NeighbouringCells
                             If AdjCell.People.Count > 0 Then
-                                AdjustCells += 1
+                                CountedCells += 1
                                 Density += AdjCell.People.Count
                             End If
                         Next
 
-                        aCell.Density = Density / AdjustCells  'simple(ish Method)
+                        aCell.Density = Density / CountedCells  'simple(ish Method)
                     Next
 
                 End If
@@ -1202,7 +1202,7 @@ nextiteration:
 
 
     Public Function WriteResults(ByVal Options As TTAMdataCls_00.cls_Options, ByVal TTAMdata As TTAMAnalysis) As String
-        Dim tot_Pop, tot_Volume, TotalTD As Single
+        Dim TotalSmokeMass, tot_Volume, TotalTD As Single
         Dim Values As String = ""
         'Create output log
         Array.Sort(TTAMdata.AllZones, AddressOf OrginalOrder)
@@ -1287,8 +1287,8 @@ nextiteration:
                                     'report smoke temperature has gone above ambient
                                     Dim MaxAveSmkTemp As Single = 0
                                     For i As Integer = 0 To UBound(.smk)
-                                        Dim ttam_smke = .smk(i).K - 273
-                                        If ttam_smke > MaxAveSmkTemp Then MaxAveSmkTemp = ttam_smke
+                                        Dim SmokeTempC = .smk(i).K - 273
+                                        If SmokeTempC > MaxAveSmkTemp Then MaxAveSmkTemp = SmokeTempC
                                     Next
                                     If MaxAveSmkTemp > Options.Smoke.T_amb Then
                                         Values &= "- Maximum smoke temp (C) = " & Format(MaxAveSmkTemp, "0.00") & vbCr
@@ -1322,7 +1322,7 @@ nextiteration:
                 End With
             End If
             ' This sums each zone's smk_t.kg_smoke for the net mass line.
-            If My.Application.Type = AppType.TTAM Or My.Application.Type = AppType.TSAM Or My.Application.Type = AppType.BuildingQRA Then tot_Pop += myZone.smk_t.kg_smoke
+            If My.Application.Type = AppType.TTAM Or My.Application.Type = AppType.TSAM Or My.Application.Type = AppType.BuildingQRA Then TotalSmokeMass += myZone.smk_t.kg_smoke
         Next
         Dim AddZonesChecked As New List(Of String)
         For Each aZone As Zones In TTAMdata.AllZones
@@ -1331,11 +1331,11 @@ nextiteration:
                 ' Stair zones are grouped by name minus its last 3 characters. For example,
                 ' "StairA_01" and "StairA_02" both give "StairA". Stair names must be at least 3
                 ' characters, as Left rejects a negative length.
-                Dim DelCharacter As String = Left(aZone.Name, aZone.Name.Length - 3)
-                If Not AddZonesChecked.Contains(DelCharacter) Then
-                    AddZonesChecked.Add(DelCharacter)
+                Dim StairBaseName As String = Left(aZone.Name, aZone.Name.Length - 3)
+                If Not AddZonesChecked.Contains(StairBaseName) Then
+                    AddZonesChecked.Add(StairBaseName)
                     For Each aZone_ As Zones In TTAMdata.AllZones
-                        If Left(aZone_.Name, Math.Max(aZone_.Name.Length - 3, 0)) = DelCharacter Then
+                        If Left(aZone_.Name, Math.Max(aZone_.Name.Length - 3, 0)) = StairBaseName Then
                             TotalTD += aZone_.TravelDistance
                             TD = aZone_.TravelDistance
                         End If
@@ -1345,7 +1345,7 @@ nextiteration:
                     ' added. For example, segments of 10, 10 and 12 give 32 - 12 + 2 = 22 m.
                     TotalTD = TotalTD - TD + 2
                     With aZone
-                        Values &= "Name = " & DelCharacter & vbCr
+                        Values &= "Name = " & StairBaseName & vbCr
                         Values &= "- TD = " & Format(TotalTD, "#.00") & " m" & vbCr
                     End With
                 End If
@@ -1354,7 +1354,7 @@ nextiteration:
 
         Values &= vbCr
 
-        If My.Application.Type = AppType.TTAM Or My.Application.Type = AppType.TSAM Or My.Application.Type = AppType.BuildingQRA Then Values &= "Net mass difference (kg) = " & Format(tot_Pop, "0.00") & vbCr
+        If My.Application.Type = AppType.TTAM Or My.Application.Type = AppType.TSAM Or My.Application.Type = AppType.BuildingQRA Then Values &= "Net mass difference (kg) = " & Format(TotalSmokeMass, "0.00") & vbCr
         My.Application.frmMain.cmb_ChartZones.SelectedIndex = 0
         My.Application.frmMain.cmb_GraphicZones.SelectedIndex = 0
 
@@ -1385,13 +1385,13 @@ nextiteration:
             For t As Integer = 1 To CInt(Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk)
                 outstr = CStr(t * Options.Analysis.TimeStepSmk)
                 For Each zone In TTAMdata.AllZones
-                    outstr &= "," & CStr(CSng(zone.smk(t).m))
+                    outstr &= "," & CStr(zone.smk(t).m)
                 Next
                 For Each zone In TTAMdata.AllZones
-                    outstr &= "," & CStr(CSng(zone.smk(t).K - 273))
+                    outstr &= "," & CStr(zone.smk(t).K - 273)
                 Next
                 For Each zone In TTAMdata.AllZones
-                    outstr &= "," & CStr(CSng(zone.smk(t).Plu_mass))
+                    outstr &= "," & CStr(zone.smk(t).Plu_mass)
                 Next
                 SW.WriteLine(outstr)
             Next
@@ -1646,10 +1646,10 @@ nextiteration:
     Public Sub UpdateOutputTable(ByVal DataView As DataGridView, ByVal CmbZones As ComboBox,
                                  ByVal Options As TTAMdataCls_00.cls_Options)
         Dim i As Integer = 1
-        ' No_Col counts table rows. OutputTimeInterval is in time steps. For example, 600 s / 1 s
+        ' NoRows counts table rows. OutputTimeInterval is in time steps. For example, 600 s / 1 s
         ' / 10 + 1 gives 61 rows, at steps 0, 10 and so on to 600.
-        Dim No_Col As Integer = Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk / Options.General.OutputTimeInterval + 1
-        Dim j As Integer = 1
+        Dim NoRows As Integer = Options.Analysis.AnalysisTime / Options.Analysis.TimeStepSmk / Options.General.OutputTimeInterval + 1
+        Dim NumCols As Integer = 1
 
         Dim OutputParams As New List(Of String)
         OutputParams.Add("Time")
@@ -1663,14 +1663,14 @@ nextiteration:
                         If CmbZones.SelectedItem = myZone.Name Then
                             For Each AnExit In myZone.MyExits
                                 If Not OutputParams.Contains(AnExit.Name & ": " & Param.Value) Then
-                                    j += 1
+                                    NumCols += 1
                                     OutputParams.Add(AnExit.Name & ": " & Param.Value)
                                 End If
                             Next
                         End If
                     Next
                 Else
-                    j += 1
+                    NumCols += 1
                     OutputParams.Add(Param.Value)
                 End If
             End If
@@ -1678,17 +1678,16 @@ nextiteration:
 
         Dim dt As New System.Data.DataTable
 
-        For i = 0 To j - 1
+        For i = 0 To NumCols - 1
             dt.Columns.Add(New System.Data.DataColumn(OutputParams(i)))
         Next
 
         Dim dr As System.Data.DataRow
         With dt
-            For row = 1 To No_Col
+            For row = 1 To NoRows
                 dr = .NewRow
-                For Col = 0 To j - 1
-                    Dim str As String = Format(GetResultValue(OutputParams(Col), ((row - 1) * Options.General.OutputTimeInterval), CmbZones, Options, TTAMdata_Result), "0.###")
-                    dr(Col) = str
+                For Col = 0 To NumCols - 1
+                    dr(Col) = Format(GetResultValue(OutputParams(Col), ((row - 1) * Options.General.OutputTimeInterval), CmbZones, Options, TTAMdata_Result), "0.###")
                 Next
                 .Rows.Add(dr)
             Next
@@ -1704,7 +1703,7 @@ nextiteration:
 
     End Sub
 
-    Public Function GetResultValue(ByVal Value As String, ByVal t As Integer,
+    Public Function GetResultValue(ByVal ParamName As String, ByVal t As Integer,
                                    ByVal CmbZones As ComboBox,
                                    ByVal Options As TTAMdataCls_00.cls_Options,
                                    ByVal TTAMdata As TTAMAnalysis) As Double
@@ -1715,7 +1714,7 @@ nextiteration:
             If CmbZones.SelectedItem = aZone.Name Then
                 With aZone
                     Try
-                        Select Case Value
+                        Select Case ParamName
                             Case "Time"
                                 Return (t * Options.Analysis.TimeStepSmk)
                             Case "Fire - HRR(kW)"
@@ -1764,9 +1763,9 @@ nextiteration:
                             Case "Population Queuing"
                                 Return .DeltaQueuing(t)
                             Case Else
-                                If Value.Contains("Exit Data") Then
+                                If ParamName.Contains("Exit Data") Then
                                     For Each anExit In aZone.MyExits
-                                        Select Case Value
+                                        Select Case ParamName
                                             Case anExit.Name & ": Exit Data - Density (p/m2)"
                                                 Dim total_density As Single = 0
                                                 Dim iterations As Integer = 0
