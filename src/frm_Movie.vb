@@ -240,8 +240,8 @@ Public Class frm_Movie
                     My.Application.frmMain.DirectX_.SpinX = CSng(.Item(0).Value)
                     My.Application.frmMain.DirectX_.SpinY = CSng(.Item(1).Value)
                     My.Application.frmMain.DirectX_.ZoomZ = CSng(.Item(2).Value)
-                    My.Application.frmMain.DirectX_.UpDown = CSng(.Item(3).Value)
-                    My.Application.frmMain.DirectX_.LeftRight = CSng(.Item(4).Value)
+                    My.Application.frmMain.DirectX_.LeftRight = CSng(.Item(3).Value)
+                    My.Application.frmMain.DirectX_.UpDown = CSng(.Item(4).Value)
                 End With
 
                 Exit Sub

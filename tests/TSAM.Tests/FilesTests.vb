@@ -114,11 +114,17 @@ Public Class FilesTests
             ' Add Values stores each camera value under its own column.
             Movie.cmd_addCameraViewPoint.PerformClick()
             Movie.data_Camera.CurrentCell = Movie.data_Camera.Rows(0).Cells(0)
+            For Each Box In {Movie.txt_Rotate_X, Movie.txt_Rotate_Y, Movie.txt_Zoom, Movie.txt_TimeSec}
+                Box.Text = "0"
+            Next
             Movie.txt_LeftRight.Text = "2"
             Movie.txt_UpDown.Text = "1"
             Movie.cmd_AddValues.PerformClick()
             Dim Camera As DataTable = Movie.data_Camera.DataSource
             Assert.Equal({"2", "1"}, {Camera.Rows(0)("LeftRight"), Camera.Rows(0)("UpDown")})
+            ' With that single row the camera takes the same columns.
+            Movie.SetCameraPosition(0)
+            Assert.Equal({2.0F, 1.0F}, {main.DirectX_.LeftRight, main.DirectX_.UpDown})
             Movie.Close()
             Assert.Null(App.Movie)
         End Using
